@@ -1,0 +1,288 @@
+Imports PWUtil5
+
+Friend Class frmMonitorSettings
+	Inherits PWUtil5.frmBaseForm
+
+    Dim m_Cancel As Boolean
+
+    ''' <summary>
+    ''' Passed in through ShowDialog and used only by the Anfang/Ende buttons.
+    ''' </summary>
+    Dim m_FirstTimeStamp As Date
+    Dim m_LastTimeStamp As Date
+    Dim m_Language As clsControlLanguageHelper
+
+    ''' <summary>
+    ''' Constructor - Initializes sub controls
+    ''' </summary>
+	Public Sub New()
+		
+        ' This call is required by the Windows Form Designer.
+        InitializeComponent()
+        ' Replaces the font set by InitializeComponent with the system menu font in regular style.
+        Me.Font = New System.Drawing.Font(System.Windows.Forms.SystemInformation.MenuFont, System.Drawing.FontStyle.Regular)
+
+	End Sub
+
+    ''' <summary>
+    ''' Displays modal dialog window for options
+    ''' </summary>
+    Public Overloads Function ShowDialog(ByVal mlanguage As clsLanguage, ByVal bDisplayMode As Boolean, ByVal FirstTimeStamp As Date, ByVal LastTimeStamp As Date) As Boolean
+        ' Starts as True so that closing by Cancel, Esc or the window's close box returns False.
+        ' Only a successful OK clears it.
+        m_Cancel = True
+        m_FirstTimeStamp = FirstTimeStamp
+        m_LastTimeStamp = LastTimeStamp
+
+        ' Must exist before SetLanguage, which calls m_Language.Update, and before btOK_Click uses
+        ' it for the message. Dispose sets it back to Nothing.
+        m_Language = New clsControlLanguageHelper(mlanguage, Me, Nothing)
+
+        SetLanguage(mlanguage)
+        ' IIf evaluates both pages and returns Object, which is assigned to SelectedTab.
+        TabControl1.SelectedTab = IIf(bDisplayMode, tbpDispMode, tbpRecMode)
+        ' Blocks until the form closes. The settings are loaded in OnLoad during this call.
+        MyBase.ShowDialog()
+        ShowDialog = Not m_Cancel
+    End Function
+    ''' <summary>
+    ''' Das ist die Übersetzfunktion.
+    ''' </summary>
+    Private Overloads Sub SetLanguage(ByVal mlanguage As clsLanguage)
+        '### ÜBERSETZUNGSROUTINE ###BEGIN###
+        'Dieser Programmteil wird durch "GenLang" automatisch erzeugt. 070508
+        'Alle folgenden Zeilen bis Z###...# nicht editieren.
+        Dim Objekt As String
+        Objekt = TypeName(Me)
+        m_Language.Update()
+
+        Me.tbpRecMode.Title = m_Language.GetString("RecordMode", "Aufzeichnungsmodus")
+        Me.tbpDispMode.Title = m_Language.GetString("DisplayMode", "Anzeigemodus")
+
+        'Z###...###END###
+
+        'Selbstdefinierte Übersetzungen
+        regexRecDest.SetLanguage(mlanguage)
+        regexRecSource.SetLanguage(mlanguage)
+        regexRecMsgText.SetLanguage(mlanguage)
+
+        regexDispDest.SetLanguage(mlanguage)
+        regexDispSource.SetLanguage(mlanguage)
+        regexDispMsgText.SetLanguage(mlanguage)
+
+    End Sub
+
+
+    Private Sub GetMonitorSettings()
+
+        ' Keys are not named symmetrically (RecRegExDestination against DispRegExDest, RecMsgCom
+        ' for chkRecMsgComm). Each name here must match its SaveSettingExt call exactly, or the
+        ' value falls back to its default.
+        regexRecSource.Text = clsRegistry.GetSettingExt("Software\QuaneVel\QuaneVel 4.0\", "Settings\{F6B6122F-C519-435b-97BB-0A88F5E0FC44}", "RecRegExSource", "")
+        regexRecDest.Text = clsRegistry.GetSettingExt("Software\QuaneVel\QuaneVel 4.0\", "Settings\{F6B6122F-C519-435b-97BB-0A88F5E0FC44}", "RecRegExDestination", "")
+        regexDispSource.Text = clsRegistry.GetSettingExt("Software\QuaneVel\QuaneVel 4.0\", "Settings\{F6B6122F-C519-435b-97BB-0A88F5E0FC44}", "DispRegExSource", "")
+        regexDispDest.Text = clsRegistry.GetSettingExt("Software\QuaneVel\QuaneVel 4.0\", "Settings\{F6B6122F-C519-435b-97BB-0A88F5E0FC44}", "DispRegExDest", "")
+        ' The stored flag is " 1" or " 0". Val skips the leading space, and times -1 turns 1 into
+        ' -1, the value of True in Visual Basic, while 0 stays 0.
+        clsCheckbox.SetCheckbox(chkRecMsgDebug, Val(clsRegistry.GetSettingExt("Software\QuaneVel\QuaneVel 4.0\", "Settings\{F6B6122F-C519-435b-97BB-0A88F5E0FC44}", "RecMsgDebug", "0")) * -1)
+        clsCheckbox.SetCheckbox(chkRecMsgTrace, Val(clsRegistry.GetSettingExt("Software\QuaneVel\QuaneVel 4.0\", "Settings\{F6B6122F-C519-435b-97BB-0A88F5E0FC44}", "RecMsgTrace", "1")) * -1)
+        clsCheckbox.SetCheckbox(chkRecMsgError, Val(clsRegistry.GetSettingExt("Software\QuaneVel\QuaneVel 4.0\", "Settings\{F6B6122F-C519-435b-97BB-0A88F5E0FC44}", "RecMsgError", "1")) * -1)
+        clsCheckbox.SetCheckbox(chkRecMsgFDTCall, Val(clsRegistry.GetSettingExt("Software\QuaneVel\QuaneVel 4.0\", "Settings\{F6B6122F-C519-435b-97BB-0A88F5E0FC44}", "RecMsgFDTCall", "0")) * -1)
+        clsCheckbox.SetCheckbox(chkRecMsgComm, Val(clsRegistry.GetSettingExt("Software\QuaneVel\QuaneVel 4.0\", "Settings\{F6B6122F-C519-435b-97BB-0A88F5E0FC44}", "RecMsgCom", "0")) * -1)
+        clsCheckbox.SetCheckbox(chkDispMsgDebug, Val(clsRegistry.GetSettingExt("Software\QuaneVel\QuaneVel 4.0\", "Settings\{F6B6122F-C519-435b-97BB-0A88F5E0FC44}", "DispMsgDebug", "0")) * -1)
+        clsCheckbox.SetCheckbox(chkDispMsgTrace, Val(clsRegistry.GetSettingExt("Software\QuaneVel\QuaneVel 4.0\", "Settings\{F6B6122F-C519-435b-97BB-0A88F5E0FC44}", "DispMsgTrace", "1")) * -1)
+        clsCheckbox.SetCheckbox(chkDispMsgError, Val(clsRegistry.GetSettingExt("Software\QuaneVel\QuaneVel 4.0\", "Settings\{F6B6122F-C519-435b-97BB-0A88F5E0FC44}", "DispMsgError", "1")) * -1)
+        clsCheckbox.SetCheckbox(chkDispMsgFDTCall, Val(clsRegistry.GetSettingExt("Software\QuaneVel\QuaneVel 4.0\", "Settings\{F6B6122F-C519-435b-97BB-0A88F5E0FC44}", "DispMsgFDTCall", "0")) * -1)
+        clsCheckbox.SetCheckbox(chkDispMsgComm, Val(clsRegistry.GetSettingExt("Software\QuaneVel\QuaneVel 4.0\", "Settings\{F6B6122F-C519-435b-97BB-0A88F5E0FC44}", "DispMsgCom", "0")) * -1)
+        regexRecMsgText.Text = clsRegistry.GetSettingExt("Software\QuaneVel\QuaneVel 4.0\", "Settings\{F6B6122F-C519-435b-97BB-0A88F5E0FC44}", "RecRegExMsgText", "")
+        regexDispMsgText.Text = clsRegistry.GetSettingExt("Software\QuaneVel\QuaneVel 4.0\", "Settings\{F6B6122F-C519-435b-97BB-0A88F5E0FC44}", "DispRegExMsgText", "")
+        clsCheckbox.SetCheckbox(chkDispTimeSpan, Val(clsRegistry.GetSettingExt("Software\QuaneVel\QuaneVel 4.0\", "Settings\{F6B6122F-C519-435b-97BB-0A88F5E0FC44}", "DispFilterTimeStamp", "0")) * -1)
+        Dim StartDate As Date
+        Dim StartTime As Date
+
+        ' Dates and times are stored as text in the current culture's short-date and long-time
+        ' formats, and DateValue/TimeValue read them back the same way. A parse exception ends
+        ' this method early, so later fields keep their designer values and OnLoad shows the
+        ' exception.
+        StartDate = DateValue(clsRegistry.GetSettingExt("Software\QuaneVel\QuaneVel 4.0\", "Settings\{F6B6122F-C519-435b-97BB-0A88F5E0FC44}", "DispStartDate", FormatDateTime(Now, DateFormat.ShortDate)))
+        StartTime = TimeValue(clsRegistry.GetSettingExt("Software\QuaneVel\QuaneVel 4.0\", "Settings\{F6B6122F-C519-435b-97BB-0A88F5E0FC44}", "DispStartTime", FormatDateTime(Now, DateFormat.LongTime)))
+
+        ' Takes the date part from one value and the time part from the other, dropping
+        ' milliseconds.
+        Dim DispStartDate As New Date(StartDate.Year, StartDate.Month, StartDate.Day, StartTime.Hour, StartTime.Minute, StartTime.Second)
+
+        ' Both pickers get the full value. On save, the date comes only from the date picker and
+        ' the time only from the time picker.
+        dtpDispStartDate.Value = DispStartDate
+        dtpDispStartTime.Value = DispStartDate
+
+
+        ' StartDate and StartTime are reused here for the end values.
+        StartDate = DateValue(clsRegistry.GetSettingExt("Software\QuaneVel\QuaneVel 4.0\", "Settings\{F6B6122F-C519-435b-97BB-0A88F5E0FC44}", "DispEndDate", FormatDateTime(Now, DateFormat.ShortDate)))
+        StartTime = TimeValue(clsRegistry.GetSettingExt("Software\QuaneVel\QuaneVel 4.0\", "Settings\{F6B6122F-C519-435b-97BB-0A88F5E0FC44}", "DispEndTime", FormatDateTime(Now, DateFormat.LongTime)))
+
+        Dim DispEndDate As New Date(StartDate.Year, StartDate.Month, StartDate.Day, StartTime.Hour, StartTime.Minute, StartTime.Second)
+
+        dtpDispEndDate.Value = DispEndDate
+        dtpDispEndTime.Value = DispEndDate
+
+        ' Replaces the designer's "5000". When the key is missing, 10000 is used.
+        txtRecMaxLogLength.Text = clsRegistry.GetSettingExt("Software\QuaneVel\QuaneVel 4.0\", "Settings\{F6B6122F-C519-435b-97BB-0A88F5E0FC44}", "RecMaxLogLen", "10000")
+
+
+    End Sub
+
+    Private Function SetMonitorSettings() As Boolean
+        Dim bValidData As Boolean
+
+        bValidData = True
+
+        ' Every check runs so all bad fields get marked, but only the first failure picks the tab
+        ' shown. The order is record source, record destination, display source, display
+        ' destination, then max log length.
+        If Not IsValidRegExPattern(regexRecSource.Text) Then
+            regexRecSource.Valid = False
+            If bValidData Then TabControl1.SelectedTab = tbpRecMode
+            bValidData = False
+        End If
+
+        If Not IsValidRegExPattern(regexRecDest.Text) Then
+            regexRecDest.Valid = False
+            If bValidData Then TabControl1.SelectedTab = tbpRecMode
+            bValidData = False
+        End If
+
+        If Not IsValidRegExPattern(regexDispSource.Text) Then
+            regexDispSource.Valid = False
+            If bValidData Then TabControl1.SelectedTab = tbpDispMode
+            bValidData = False
+        End If
+
+        If Not IsValidRegExPattern(regexDispDest.Text) Then
+            regexDispDest.Valid = False
+            If bValidData Then TabControl1.SelectedTab = tbpDispMode
+            bValidData = False
+        End If
+
+        Try
+            ' Only checks that the text parses as Int32. Empty text or anything beyond ±2147483647
+            ' fails, while zero and negative numbers pass. The typed text, not the parsed number,
+            ' is saved.
+            Convert.ToInt32(txtRecMaxLogLength.Text)
+        Catch ex As Exception
+            ' The red color stays until txtRecMaxLogLength_TextChanged resets it on the next edit.
+            txtRecMaxLogLength.BackColor = System.Drawing.Color.Red
+            If bValidData Then TabControl1.SelectedTab = tbpRecMode
+            bValidData = False
+        End Try
+
+        ' Nothing is written unless every check has passed.
+        If Not bValidData Then
+            SetMonitorSettings = False
+            Exit Function
+        End If
+        'set regex filter expressions
+        clsRegistry.SaveSettingExt("Software\QuaneVel\QuaneVel 4.0\", "Settings\{F6B6122F-C519-435b-97BB-0A88F5E0FC44}", "RecRegExSource", regexRecSource.Text)
+        clsRegistry.SaveSettingExt("Software\QuaneVel\QuaneVel 4.0\", "Settings\{F6B6122F-C519-435b-97BB-0A88F5E0FC44}", "RecRegExDestination", regexRecDest.Text)
+        clsRegistry.SaveSettingExt("Software\QuaneVel\QuaneVel 4.0\", "Settings\{F6B6122F-C519-435b-97BB-0A88F5E0FC44}", "DispRegExSource", regexDispSource.Text)
+        clsRegistry.SaveSettingExt("Software\QuaneVel\QuaneVel 4.0\", "Settings\{F6B6122F-C519-435b-97BB-0A88F5E0FC44}", "DispRegExDest", regexDispDest.Text)
+        ' Str puts a leading space before non-negative numbers, so Str(1) writes " 1". The Val
+        ' calls on load accept that form.
+        clsRegistry.SaveSettingExt("Software\QuaneVel\QuaneVel 4.0\", "Settings\{F6B6122F-C519-435b-97BB-0A88F5E0FC44}", "RecMsgDebug", Str(clsCheckbox.GetCheckbox(chkRecMsgDebug, 1, 0)))
+        clsRegistry.SaveSettingExt("Software\QuaneVel\QuaneVel 4.0\", "Settings\{F6B6122F-C519-435b-97BB-0A88F5E0FC44}", "RecMsgTrace", Str(clsCheckbox.GetCheckbox(chkRecMsgTrace, 1, 0)))
+        clsRegistry.SaveSettingExt("Software\QuaneVel\QuaneVel 4.0\", "Settings\{F6B6122F-C519-435b-97BB-0A88F5E0FC44}", "RecMsgError", Str(clsCheckbox.GetCheckbox(chkRecMsgError, 1, 0)))
+        clsRegistry.SaveSettingExt("Software\QuaneVel\QuaneVel 4.0\", "Settings\{F6B6122F-C519-435b-97BB-0A88F5E0FC44}", "RecMsgFDTCall", Str(clsCheckbox.GetCheckbox(chkRecMsgFDTCall, 1, 0)))
+        clsRegistry.SaveSettingExt("Software\QuaneVel\QuaneVel 4.0\", "Settings\{F6B6122F-C519-435b-97BB-0A88F5E0FC44}", "RecMsgCom", Str(clsCheckbox.GetCheckbox(chkRecMsgComm, 1, 0)))
+        clsRegistry.SaveSettingExt("Software\QuaneVel\QuaneVel 4.0\", "Settings\{F6B6122F-C519-435b-97BB-0A88F5E0FC44}", "DispMsgDebug", Str(clsCheckbox.GetCheckbox(chkDispMsgDebug, 1, 0)))
+        clsRegistry.SaveSettingExt("Software\QuaneVel\QuaneVel 4.0\", "Settings\{F6B6122F-C519-435b-97BB-0A88F5E0FC44}", "DispMsgTrace", Str(clsCheckbox.GetCheckbox(chkDispMsgTrace, 1, 0)))
+        clsRegistry.SaveSettingExt("Software\QuaneVel\QuaneVel 4.0\", "Settings\{F6B6122F-C519-435b-97BB-0A88F5E0FC44}", "DispMsgError", Str(clsCheckbox.GetCheckbox(chkDispMsgError, 1, 0)))
+        clsRegistry.SaveSettingExt("Software\QuaneVel\QuaneVel 4.0\", "Settings\{F6B6122F-C519-435b-97BB-0A88F5E0FC44}", "DispMsgFDTCall", Str(clsCheckbox.GetCheckbox(chkDispMsgFDTCall, 1, 0)))
+        clsRegistry.SaveSettingExt("Software\QuaneVel\QuaneVel 4.0\", "Settings\{F6B6122F-C519-435b-97BB-0A88F5E0FC44}", "DispMsgCom", Str(clsCheckbox.GetCheckbox(chkDispMsgComm, 1, 0)))
+        clsRegistry.SaveSettingExt("Software\QuaneVel\QuaneVel 4.0\", "Settings\{F6B6122F-C519-435b-97BB-0A88F5E0FC44}", "RecRegExMsgText", regexRecMsgText.Text)
+        clsRegistry.SaveSettingExt("Software\QuaneVel\QuaneVel 4.0\", "Settings\{F6B6122F-C519-435b-97BB-0A88F5E0FC44}", "DispRegExMsgText", regexDispMsgText.Text)
+        clsRegistry.SaveSettingExt("Software\QuaneVel\QuaneVel 4.0\", "Settings\{F6B6122F-C519-435b-97BB-0A88F5E0FC44}", "DispFilterTimeStamp", Str(clsCheckbox.GetCheckbox(chkDispTimeSpan, 1, 0)))
+
+        clsRegistry.SaveSettingExt("Software\QuaneVel\QuaneVel 4.0\", "Settings\{F6B6122F-C519-435b-97BB-0A88F5E0FC44}", "DispStartDate", FormatDateTime(dtpDispStartDate.Value, DateFormat.ShortDate))
+        clsRegistry.SaveSettingExt("Software\QuaneVel\QuaneVel 4.0\", "Settings\{F6B6122F-C519-435b-97BB-0A88F5E0FC44}", "DispStartTime", FormatDateTime(dtpDispStartTime.Value, DateFormat.LongTime))
+
+        clsRegistry.SaveSettingExt("Software\QuaneVel\QuaneVel 4.0\", "Settings\{F6B6122F-C519-435b-97BB-0A88F5E0FC44}", "DispEndDate", FormatDateTime(dtpDispEndDate.Value, DateFormat.ShortDate))
+        clsRegistry.SaveSettingExt("Software\QuaneVel\QuaneVel 4.0\", "Settings\{F6B6122F-C519-435b-97BB-0A88F5E0FC44}", "DispEndTime", FormatDateTime(dtpDispEndTime.Value, DateFormat.LongTime))
+
+        clsRegistry.SaveSettingExt("Software\QuaneVel\QuaneVel 4.0\", "Settings\{F6B6122F-C519-435b-97BB-0A88F5E0FC44}", "RecMaxLogLen", txtRecMaxLogLength.Text)
+
+        SetMonitorSettings = True
+
+    End Function
+
+    Private Sub btGoto_Click(ByVal sender As Object, ByVal e As System.EventArgs) Handles btDispGotoLast.Click, btDispGotoFirst.Click
+        Dim FilterDate As New Date
+        If sender Is btDispGotoFirst Then
+            ' Rebuilt from its parts so milliseconds are dropped, matching the second-level values
+            ' that get saved.
+            FilterDate = New Date(m_FirstTimeStamp.Year, m_FirstTimeStamp.Month, m_FirstTimeStamp.Day, m_FirstTimeStamp.Hour, m_FirstTimeStamp.Minute, m_FirstTimeStamp.Second)
+            dtpDispStartDate.Value = FilterDate
+            dtpDispStartTime.Value = FilterDate
+
+        ElseIf sender Is btDispGotoLast Then
+            FilterDate = New Date(m_LastTimeStamp.Year, m_LastTimeStamp.Month, m_LastTimeStamp.Day, m_LastTimeStamp.Hour, m_LastTimeStamp.Minute, m_LastTimeStamp.Second)
+            dtpDispEndDate.Value = FilterDate
+            dtpDispEndTime.Value = FilterDate
+        End If
+    End Sub
+
+    Private Sub btCancel_Click(ByVal eventSender As System.Object, ByVal eventArgs As System.EventArgs) Handles btCancel.Click
+        Me.Close()
+    End Sub
+
+    Private Sub btOK_Click(ByVal eventSender As System.Object, ByVal eventArgs As System.EventArgs) Handles btOK.Click
+        ' On failure the dialog stays open with the invalid fields marked.
+        If SetMonitorSettings() Then
+            m_Cancel = False
+            Me.Close()
+        Else
+            MsgBox(m_Language.GetString("msgInvalidSettings", "Einige Einstellungen sind ungültig. Bitte korrigieren Sie rot gekennzeichnete Felder."), MsgBoxStyle.Information, m_Language.GetString("frmMonitorSettings", "Monitor Einstellungen"))
+        End If
+    End Sub
+
+	''' <summary>
+	''' The pickers and the goto buttons change state only through this event. The designer starts
+	''' the box checked, so a stored 0 fires the event and disables them.
+	''' </summary>
+	Private Sub chkDispTimeSpan_CheckedChanged(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles chkDispTimeSpan.CheckedChanged
+		Dim Enabled As Boolean
+
+        Enabled = chkDispTimeSpan.Checked
+
+        dtpDispStartDate.Enabled = Enabled
+        dtpDispStartTime.Enabled = Enabled
+        dtpDispEndDate.Enabled = Enabled
+        dtpDispEndTime.Enabled = Enabled
+        btDispGotoFirst.Enabled = Enabled
+        btDispGotoLast.Enabled = Enabled
+
+	End Sub
+
+    ''' <summary>
+    ''' Settings are loaded before MyBase.OnLoad, so Load handlers see the stored values. On an
+    ''' exception the dialog still opens with whatever was read so far.
+    ''' </summary>
+    Protected Overrides Sub OnLoad(ByVal e As System.EventArgs)
+
+        Try
+            PWDebug.TraceIn()
+
+            GetMonitorSettings()
+
+            PWDebug.TraceOut(Nothing)
+
+        Catch ex As Exception
+            PWDebug.ShowException(ex)
+        End Try
+
+        MyBase.OnLoad(e)
+
+    End Sub
+    Private Sub txtRecMaxLogLength_TextChanged(sender As Object, e As EventArgs) Handles txtRecMaxLogLength.TextChanged
+        txtRecMaxLogLength.BackColor = SystemColors.Window
+    End Sub
+End Class
