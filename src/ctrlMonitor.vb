@@ -21,7 +21,7 @@ Partial Public Class ctrlMonitor
 
 #Region "Delegates"
 
-    Private Delegate Sub AddLogDelegate(ByVal desc As QuaneVelLogDescriptor, ByVal Source As String, ByVal SourceType As QuaneVelEnumObjectTyp, ByVal Destination As String, ByVal DestinationType As QuaneVelEnumObjectTyp, ByVal MsgClass As MESSAGE_CLASS, ByVal TimeStamp As Date)
+    Private Delegate Sub AddLogDelegate(ByVal desc As PACTwareLogDescriptor, ByVal Source As String, ByVal SourceType As PACTwareEnumObjectTyp, ByVal Destination As String, ByVal DestinationType As PACTwareEnumObjectTyp, ByVal MsgClass As MESSAGE_CLASS, ByVal TimeStamp As Date)
     Private Delegate Sub ClearLogsDelegate()
 
 #End Region
@@ -159,37 +159,37 @@ Partial Public Class ctrlMonitor
     ''' </summary>
     Private Sub GetMonitorSettings()
         'read filter from registry 
-        m_RecFilterRegExSource = clsRegistry.GetSettingExt("Software\QuaneVel\QuaneVel 4.0\", "Settings\{F6B6122F-C519-435b-97BB-0A88F5E0FC44}", "RecRegExSource", "")
-        m_RecFilterRegExDest = clsRegistry.GetSettingExt("Software\QuaneVel\QuaneVel 4.0\", "Settings\{F6B6122F-C519-435b-97BB-0A88F5E0FC44}", "RecRegExDestination", "")
-        m_DispFilterRegExSource = clsRegistry.GetSettingExt("Software\QuaneVel\QuaneVel 4.0\", "Settings\{F6B6122F-C519-435b-97BB-0A88F5E0FC44}", "DispRegExSource", "")
-        m_DispFilterRegExDest = clsRegistry.GetSettingExt("Software\QuaneVel\QuaneVel 4.0\", "Settings\{F6B6122F-C519-435b-97BB-0A88F5E0FC44}", "DispRegExDest", "")
+        m_RecFilterRegExSource = clsRegistry.GetSettingExt("Software\PACTware\PACTware 4.0\", "Settings\{F6B6122F-C519-435b-97BB-0A88F5E0FC44}", "RecRegExSource", "")
+        m_RecFilterRegExDest = clsRegistry.GetSettingExt("Software\PACTware\PACTware 4.0\", "Settings\{F6B6122F-C519-435b-97BB-0A88F5E0FC44}", "RecRegExDestination", "")
+        m_DispFilterRegExSource = clsRegistry.GetSettingExt("Software\PACTware\PACTware 4.0\", "Settings\{F6B6122F-C519-435b-97BB-0A88F5E0FC44}", "DispRegExSource", "")
+        m_DispFilterRegExDest = clsRegistry.GetSettingExt("Software\PACTware\PACTware 4.0\", "Settings\{F6B6122F-C519-435b-97BB-0A88F5E0FC44}", "DispRegExDest", "")
 
-        m_RecMsgDebug = Val(clsRegistry.GetSettingExt("Software\QuaneVel\QuaneVel 4.0\", "Settings\{F6B6122F-C519-435b-97BB-0A88F5E0FC44}", "RecMsgDebug", "0")) <> 0
-        m_RecMsgTrace = Val(clsRegistry.GetSettingExt("Software\QuaneVel\QuaneVel 4.0\", "Settings\{F6B6122F-C519-435b-97BB-0A88F5E0FC44}", "RecMsgTrace", "1")) <> 0
-        m_RecMsgError = Val(clsRegistry.GetSettingExt("Software\QuaneVel\QuaneVel 4.0\", "Settings\{F6B6122F-C519-435b-97BB-0A88F5E0FC44}", "RecMsgError", "1")) <> 0
-        m_RecMsgFDTCall = Val(clsRegistry.GetSettingExt("Software\QuaneVel\QuaneVel 4.0\", "Settings\{F6B6122F-C519-435b-97BB-0A88F5E0FC44}", "RecMsgFDTCall", "0")) <> 0
-        m_RecMsgCom = Val(clsRegistry.GetSettingExt("Software\QuaneVel\QuaneVel 4.0\", "Settings\{F6B6122F-C519-435b-97BB-0A88F5E0FC44}", "RecMsgCom", "0")) <> 0
+        m_RecMsgDebug = Val(clsRegistry.GetSettingExt("Software\PACTware\PACTware 4.0\", "Settings\{F6B6122F-C519-435b-97BB-0A88F5E0FC44}", "RecMsgDebug", "0")) <> 0
+        m_RecMsgTrace = Val(clsRegistry.GetSettingExt("Software\PACTware\PACTware 4.0\", "Settings\{F6B6122F-C519-435b-97BB-0A88F5E0FC44}", "RecMsgTrace", "1")) <> 0
+        m_RecMsgError = Val(clsRegistry.GetSettingExt("Software\PACTware\PACTware 4.0\", "Settings\{F6B6122F-C519-435b-97BB-0A88F5E0FC44}", "RecMsgError", "1")) <> 0
+        m_RecMsgFDTCall = Val(clsRegistry.GetSettingExt("Software\PACTware\PACTware 4.0\", "Settings\{F6B6122F-C519-435b-97BB-0A88F5E0FC44}", "RecMsgFDTCall", "0")) <> 0
+        m_RecMsgCom = Val(clsRegistry.GetSettingExt("Software\PACTware\PACTware 4.0\", "Settings\{F6B6122F-C519-435b-97BB-0A88F5E0FC44}", "RecMsgCom", "0")) <> 0
 
-        m_DispMsgDebug = Val(clsRegistry.GetSettingExt("Software\QuaneVel\QuaneVel 4.0\", "Settings\{F6B6122F-C519-435b-97BB-0A88F5E0FC44}", "DispMsgDebug", "0")) <> 0
-        m_DispMsgTrace = Val(clsRegistry.GetSettingExt("Software\QuaneVel\QuaneVel 4.0\", "Settings\{F6B6122F-C519-435b-97BB-0A88F5E0FC44}", "DispMsgTrace", "1")) <> 0
-        m_DispMsgError = Val(clsRegistry.GetSettingExt("Software\QuaneVel\QuaneVel 4.0\", "Settings\{F6B6122F-C519-435b-97BB-0A88F5E0FC44}", "DispMsgError", "1")) <> 0
-        m_DispMsgFDTCall = Val(clsRegistry.GetSettingExt("Software\QuaneVel\QuaneVel 4.0\", "Settings\{F6B6122F-C519-435b-97BB-0A88F5E0FC44}", "DispMsgFDTCall", "0")) <> 0
-        m_DispMsgCom = Val(clsRegistry.GetSettingExt("Software\QuaneVel\QuaneVel 4.0\", "Settings\{F6B6122F-C519-435b-97BB-0A88F5E0FC44}", "DispMsgCom", "0")) <> 0
+        m_DispMsgDebug = Val(clsRegistry.GetSettingExt("Software\PACTware\PACTware 4.0\", "Settings\{F6B6122F-C519-435b-97BB-0A88F5E0FC44}", "DispMsgDebug", "0")) <> 0
+        m_DispMsgTrace = Val(clsRegistry.GetSettingExt("Software\PACTware\PACTware 4.0\", "Settings\{F6B6122F-C519-435b-97BB-0A88F5E0FC44}", "DispMsgTrace", "1")) <> 0
+        m_DispMsgError = Val(clsRegistry.GetSettingExt("Software\PACTware\PACTware 4.0\", "Settings\{F6B6122F-C519-435b-97BB-0A88F5E0FC44}", "DispMsgError", "1")) <> 0
+        m_DispMsgFDTCall = Val(clsRegistry.GetSettingExt("Software\PACTware\PACTware 4.0\", "Settings\{F6B6122F-C519-435b-97BB-0A88F5E0FC44}", "DispMsgFDTCall", "0")) <> 0
+        m_DispMsgCom = Val(clsRegistry.GetSettingExt("Software\PACTware\PACTware 4.0\", "Settings\{F6B6122F-C519-435b-97BB-0A88F5E0FC44}", "DispMsgCom", "0")) <> 0
 
-        m_RecFilterRegExMsgText = clsRegistry.GetSettingExt("Software\QuaneVel\QuaneVel 4.0\", "Settings\{F6B6122F-C519-435b-97BB-0A88F5E0FC44}", "RecRegExMsgText", "")
-        m_DispFilterRegExMsgText = clsRegistry.GetSettingExt("Software\QuaneVel\QuaneVel 4.0\", "Settings\{F6B6122F-C519-435b-97BB-0A88F5E0FC44}", "DispRegExMsgText", "")
+        m_RecFilterRegExMsgText = clsRegistry.GetSettingExt("Software\PACTware\PACTware 4.0\", "Settings\{F6B6122F-C519-435b-97BB-0A88F5E0FC44}", "RecRegExMsgText", "")
+        m_DispFilterRegExMsgText = clsRegistry.GetSettingExt("Software\PACTware\PACTware 4.0\", "Settings\{F6B6122F-C519-435b-97BB-0A88F5E0FC44}", "DispRegExMsgText", "")
 
-        m_DispFilterTimeStamp = Val(clsRegistry.GetSettingExt("Software\QuaneVel\QuaneVel 4.0\", "Settings\{F6B6122F-C519-435b-97BB-0A88F5E0FC44}", "DispFilterTimeStamp", "0")) <> 0
+        m_DispFilterTimeStamp = Val(clsRegistry.GetSettingExt("Software\PACTware\PACTware 4.0\", "Settings\{F6B6122F-C519-435b-97BB-0A88F5E0FC44}", "DispFilterTimeStamp", "0")) <> 0
         ' Date and time are stored separately and parsed in the current culture. Milliseconds are
         ' dropped when combined, and a missing value defaults to now.
-        Dim Date_Renamed As Date = DateValue(clsRegistry.GetSettingExt("Software\QuaneVel\QuaneVel 4.0\", "Settings\{F6B6122F-C519-435b-97BB-0A88F5E0FC44}", "DispStartDate", FormatDateTime(Now, DateFormat.ShortDate)))
-        Dim Time_Renamed As Date = TimeValue(clsRegistry.GetSettingExt("Software\QuaneVel\QuaneVel 4.0\", "Settings\{F6B6122F-C519-435b-97BB-0A88F5E0FC44}", "DispStartTime", FormatDateTime(Now, DateFormat.LongTime)))
+        Dim Date_Renamed As Date = DateValue(clsRegistry.GetSettingExt("Software\PACTware\PACTware 4.0\", "Settings\{F6B6122F-C519-435b-97BB-0A88F5E0FC44}", "DispStartDate", FormatDateTime(Now, DateFormat.ShortDate)))
+        Dim Time_Renamed As Date = TimeValue(clsRegistry.GetSettingExt("Software\PACTware\PACTware 4.0\", "Settings\{F6B6122F-C519-435b-97BB-0A88F5E0FC44}", "DispStartTime", FormatDateTime(Now, DateFormat.LongTime)))
         m_DispFilterStartDateTime = New Date(Date_Renamed.Year, Date_Renamed.Month, Date_Renamed.Day, Time_Renamed.Hour, Time_Renamed.Minute, Time_Renamed.Second)
-        Date_Renamed = DateValue(clsRegistry.GetSettingExt("Software\QuaneVel\QuaneVel 4.0\", "Settings\{F6B6122F-C519-435b-97BB-0A88F5E0FC44}", "DispEndDate", FormatDateTime(Now, DateFormat.ShortDate)))
-        Time_Renamed = TimeValue(clsRegistry.GetSettingExt("Software\QuaneVel\QuaneVel 4.0\", "Settings\{F6B6122F-C519-435b-97BB-0A88F5E0FC44}", "DispEndTime", FormatDateTime(Now, DateFormat.LongTime)))
+        Date_Renamed = DateValue(clsRegistry.GetSettingExt("Software\PACTware\PACTware 4.0\", "Settings\{F6B6122F-C519-435b-97BB-0A88F5E0FC44}", "DispEndDate", FormatDateTime(Now, DateFormat.ShortDate)))
+        Time_Renamed = TimeValue(clsRegistry.GetSettingExt("Software\PACTware\PACTware 4.0\", "Settings\{F6B6122F-C519-435b-97BB-0A88F5E0FC44}", "DispEndTime", FormatDateTime(Now, DateFormat.LongTime)))
         m_DispFilterEndDateTime = New Date(Date_Renamed.Year, Date_Renamed.Month, Date_Renamed.Day, Time_Renamed.Hour, Time_Renamed.Minute, Time_Renamed.Second)
 
-        m_RecMaxLogLen = CLng(Val(clsRegistry.GetSettingExt("Software\QuaneVel\QuaneVel 4.0\", "Settings\{F6B6122F-C519-435b-97BB-0A88F5E0FC44}", "RecMaxLogLen", "10000")))
+        m_RecMaxLogLen = CLng(Val(clsRegistry.GetSettingExt("Software\PACTware\PACTware 4.0\", "Settings\{F6B6122F-C519-435b-97BB-0A88F5E0FC44}", "RecMaxLogLen", "10000")))
     End Sub
 
     ''' <summary>
@@ -210,7 +210,7 @@ Partial Public Class ctrlMonitor
     ''' The entry number is the highest number in the grid plus 1, or 1 for an empty grid. Numbering
     ''' continues after trimming and restarts only after ClearLogs.
     ''' </summary>
-    Private Sub AddLog(ByVal desc As QuaneVelLogDescriptor, ByVal Source As String, ByVal SourceType As QuaneVelEnumObjectTyp, ByVal Destination As String, ByVal DestinationType As QuaneVelEnumObjectTyp, ByVal MsgClass As MESSAGE_CLASS, ByVal TimeStamp As Date)
+    Private Sub AddLog(ByVal desc As PACTwareLogDescriptor, ByVal Source As String, ByVal SourceType As PACTwareEnumObjectTyp, ByVal Destination As String, ByVal DestinationType As PACTwareEnumObjectTyp, ByVal MsgClass As MESSAGE_CLASS, ByVal TimeStamp As Date)
         Dim EntryNr As Integer
 
         If GetEntryNr(False, EntryNr) Then
@@ -226,7 +226,7 @@ Partial Public Class ctrlMonitor
     ''' SetLanguage, ApplyFilter and btSave read UserData, so both must always be set. Trace and Com
     ''' rows keep the default style.
     ''' </summary>
-    Private Sub AddGridEntry(ByVal EntryNr As Integer, ByVal Source As String, ByVal SourceType As QuaneVelEnumObjectTyp, ByVal Destination As String, ByVal DestinationType As QuaneVelEnumObjectTyp, ByVal TimeStamp As Date, ByVal MsgClass As MESSAGE_CLASS, ByVal MsgText As String)
+    Private Sub AddGridEntry(ByVal EntryNr As Integer, ByVal Source As String, ByVal SourceType As PACTwareEnumObjectTyp, ByVal Destination As String, ByVal DestinationType As PACTwareEnumObjectTyp, ByVal TimeStamp As Date, ByVal MsgClass As MESSAGE_CLASS, ByVal MsgText As String)
         Dim sMsgClass As String
         Dim Row As Row
 
@@ -312,8 +312,8 @@ Partial Public Class ctrlMonitor
     ''' destination is classed as an FDT call regardless of its Typ. A Typ not listed stays
     ''' MSG_UNKNOWN. The time stamp is taken at arrival (Now).
     ''' </summary>
-    Private Function IsFilteredLog(ByVal desc As QuaneVelLogDescriptor, ByRef Source As String, ByRef SourceType As QuaneVelEnumObjectTyp, ByRef Destination As String, ByRef DestinationType As QuaneVelEnumObjectTyp, ByRef MsgClass As MESSAGE_CLASS, ByRef TimeStamp As Date) As Boolean
-        Dim info As IQuaneVelInfomation
+    Private Function IsFilteredLog(ByVal desc As PACTwareLogDescriptor, ByRef Source As String, ByRef SourceType As PACTwareEnumObjectTyp, ByRef Destination As String, ByRef DestinationType As PACTwareEnumObjectTyp, ByRef MsgClass As MESSAGE_CLASS, ByRef TimeStamp As Date) As Boolean
+        Dim info As IPACTwareInfomation
 
         MsgClass = MESSAGE_CLASS.MSG_UNKNOWN
 
@@ -325,7 +325,7 @@ Partial Public Class ctrlMonitor
             Try
                 ' If the object does not implement the info interface, the cast throws and the
                 ' type name is shown instead.
-                info = CType(desc.Source, IQuaneVelInfomation)
+                info = CType(desc.Source, IPACTwareInfomation)
                 Source = info.Name
             Catch ex As Exception
                 Source = TypeName(desc.Source)
@@ -338,7 +338,7 @@ Partial Public Class ctrlMonitor
             MsgClass = MESSAGE_CLASS.MSG_FDTCALL
             DestinationType = desc.Destination.ObjectTyp
             Try
-                info = CType(desc.Destination, IQuaneVelInfomation)
+                info = CType(desc.Destination, IPACTwareInfomation)
                 Destination = info.Name
             Catch ex As Exception
                 Destination = TypeName(desc.Destination)
@@ -347,13 +347,13 @@ Partial Public Class ctrlMonitor
         'convert message class
         If (MsgClass <> MESSAGE_CLASS.MSG_FDTCALL) Then
             Select Case desc.Typ
-                Case QuaneVelEnumLogTyp.Debug
+                Case PACTwareEnumLogTyp.Debug
                     MsgClass = MESSAGE_CLASS.MSG_DEBUG
-                Case QuaneVelEnumLogTyp.Info
+                Case PACTwareEnumLogTyp.Info
                     MsgClass = MESSAGE_CLASS.MSG_TRACE
-                Case QuaneVelEnumLogTyp.Warning, QuaneVelEnumLogTyp.Critical
+                Case PACTwareEnumLogTyp.Warning, PACTwareEnumLogTyp.Critical
                     MsgClass = MESSAGE_CLASS.MSG_ERROR
-                Case QuaneVelEnumLogTyp.Com
+                Case PACTwareEnumLogTyp.Com
                     MsgClass = MESSAGE_CLASS.MSG_COM
             End Select
         End If
@@ -744,13 +744,13 @@ Partial Public Class ctrlMonitor
 
 #Region "Interface implementation"
 
-    Protected Overrides ReadOnly Property IQuaneVelDescriptor_Id() As String
+    Protected Overrides ReadOnly Property IPACTwareDescriptor_Id() As String
         Get
             Return "{9D188F36-B1E5-410b-A9A1-FA683F5B9236}"
         End Get
     End Property
 
-    Public Overrides ReadOnly Property IQuaneVelInfomation_Icon() As System.Drawing.Icon
+    Public Overrides ReadOnly Property IPACTwareInfomation_Icon() As System.Drawing.Icon
         Get
             Return New System.Drawing.Icon(Me.GetType, "MONITOR.ICO")
         End Get
@@ -765,7 +765,7 @@ Partial Public Class ctrlMonitor
                 'set some attributes
                 m_Source = CType(Me.Source, clsAddin)
                 m_Language = New clsControlLanguageHelper(m_Source.MainLanguage, Me, Nothing)
-                m_Source.MonitorWndId = CType(Me.Wnd, IQuaneVelDescriptor).Id
+                m_Source.MonitorWndId = CType(Me.Wnd, IPACTwareDescriptor).Id
                 '
                 'load settings
                 LoadSettings()
@@ -834,12 +834,12 @@ Partial Public Class ctrlMonitor
     ''' live logs are dropped and not counted as filtered. Exceptions are swallowed so the log
     ''' source never sees a failure from this handler.
     ''' </summary>
-    Private Sub Log_Log(ByVal sender As Object, ByVal e As PWID.EventArgs.QuaneVelEventLogDescriptorArgs)
-        Dim logdesc As QuaneVelLogDescriptor
+    Private Sub Log_Log(ByVal sender As Object, ByVal e As PWID.EventArgs.PACTwareEventLogDescriptorArgs)
+        Dim logdesc As PACTwareLogDescriptor
         Dim Source As String
-        Dim SourceType As QuaneVelEnumObjectTyp
+        Dim SourceType As PACTwareEnumObjectTyp
         Dim Destination As String
-        Dim DestinationType As QuaneVelEnumObjectTyp
+        Dim DestinationType As PACTwareEnumObjectTyp
         Dim MsgClass As MESSAGE_CLASS
         Dim TimeStamp As Date
 
@@ -872,7 +872,7 @@ Partial Public Class ctrlMonitor
     ''' <summary>
     ''' Same thread marshalling as Log_Log. The grid is cleared on the UI thread.
     ''' </summary>
-    Private Sub Log_Clear(ByVal sender As Object, ByVal e As PWID.EventArgs.QuaneVelEventActionBaseArgs)
+    Private Sub Log_Clear(ByVal sender As Object, ByVal e As PWID.EventArgs.PACTwareEventActionBaseArgs)
         Try
             If Not Me.InvokeRequired Then
                 ClearLogs()
@@ -1023,10 +1023,10 @@ ErrorHandler:
         Dim ColEntryNr As Integer = 0
         'column index for source
         Dim ColSource As Integer = 0
-        Dim SourceEnum As QuaneVelEnumObjectTyp = Nothing
+        Dim SourceEnum As PACTwareEnumObjectTyp = Nothing
         'column index for Destination
         Dim ColDestination As Integer = 0
-        Dim DestinationEnum As QuaneVelEnumObjectTyp = Nothing
+        Dim DestinationEnum As PACTwareEnumObjectTyp = Nothing
         'column index for TimeStamp
         Dim ColTimeStamp As Integer = 0
         Dim TimeStamp As Date
@@ -1393,13 +1393,13 @@ ErrorHandler:
         Dim column As Column
 
         column = flxComm.Cols(ColName)
-        column.Width = CInt(Val(clsRegistry.GetSettingExt("Software\QuaneVel\QuaneVel 4.0\", "Settings\{F6B6122F-C519-435b-97BB-0A88F5E0FC44}", "Column" & ColName & "Width", column.Width.ToString())))
-        column.Move(CInt(Val(clsRegistry.GetSettingExt("Software\QuaneVel\QuaneVel 4.0\", "Settings\{F6B6122F-C519-435b-97BB-0A88F5E0FC44}", "Column" & ColName & "Index", column.Index.ToString()))))
+        column.Width = CInt(Val(clsRegistry.GetSettingExt("Software\PACTware\PACTware 4.0\", "Settings\{F6B6122F-C519-435b-97BB-0A88F5E0FC44}", "Column" & ColName & "Width", column.Width.ToString())))
+        column.Move(CInt(Val(clsRegistry.GetSettingExt("Software\PACTware\PACTware 4.0\", "Settings\{F6B6122F-C519-435b-97BB-0A88F5E0FC44}", "Column" & ColName & "Index", column.Index.ToString()))))
         'if menu is passed, get its graphical state
         If mnItem IsNot Nothing Then
             ' Stored as "1"/"0"; the default is built from the current visibility, which yields
             ' "-1" for True.
-            mnItem.Checked = CBool(clsRegistry.GetSettingExt("Software\QuaneVel\QuaneVel 4.0\", "Settings\{F6B6122F-C519-435b-97BB-0A88F5E0FC44}", "Column" & ColName & "Visible", CInt(column.Visible).ToString()))
+            mnItem.Checked = CBool(clsRegistry.GetSettingExt("Software\PACTware\PACTware 4.0\", "Settings\{F6B6122F-C519-435b-97BB-0A88F5E0FC44}", "Column" & ColName & "Visible", CInt(column.Visible).ToString()))
         End If
     End Sub
 
@@ -1425,11 +1425,11 @@ ErrorHandler:
         Dim column As Column
 
         column = flxComm.Cols(ColName)
-        clsRegistry.SaveSettingExt("Software\QuaneVel\QuaneVel 4.0\", "Settings\{F6B6122F-C519-435b-97BB-0A88F5E0FC44}", "Column" & ColName & "Width", column.Width.ToString())
-        clsRegistry.SaveSettingExt("Software\QuaneVel\QuaneVel 4.0\", "Settings\{F6B6122F-C519-435b-97BB-0A88F5E0FC44}", "Column" & ColName & "Index", column.Index.ToString())
+        clsRegistry.SaveSettingExt("Software\PACTware\PACTware 4.0\", "Settings\{F6B6122F-C519-435b-97BB-0A88F5E0FC44}", "Column" & ColName & "Width", column.Width.ToString())
+        clsRegistry.SaveSettingExt("Software\PACTware\PACTware 4.0\", "Settings\{F6B6122F-C519-435b-97BB-0A88F5E0FC44}", "Column" & ColName & "Index", column.Index.ToString())
         'if menu is passed, save graphical state
         If mnItem IsNot Nothing Then
-            clsRegistry.SaveSettingExt("Software\QuaneVel\QuaneVel 4.0\", "Settings\{F6B6122F-C519-435b-97BB-0A88F5E0FC44}", "Column" & ColName & "Visible", CStr(IIf(mnItem.Checked, "1", "0")))
+            clsRegistry.SaveSettingExt("Software\PACTware\PACTware 4.0\", "Settings\{F6B6122F-C519-435b-97BB-0A88F5E0FC44}", "Column" & ColName & "Visible", CStr(IIf(mnItem.Checked, "1", "0")))
         End If
     End Sub
 
@@ -1459,18 +1459,18 @@ ErrorHandler:
     Protected Overrides Sub OnHandleCreated(ByVal e As System.EventArgs)
         MyBase.OnHandleCreated(e)
         Dim Source As String = ""
-        Dim SourceType As QuaneVelEnumObjectTyp = Nothing
+        Dim SourceType As PACTwareEnumObjectTyp = Nothing
         Dim Destination As String = ""
 
         AddHandler PWBOLog.LogEvent, AddressOf Log_Log
         AddHandler PWBOLog.ClearEvent, AddressOf Log_Clear
-        Dim DestinationType As QuaneVelEnumObjectTyp
+        Dim DestinationType As PACTwareEnumObjectTyp
         Dim MsgClass As MESSAGE_CLASS
         Dim TimeStamp As Date
         '
         'process current logs
         If (Not m_DisplayMode) Then
-            For Each log As QuaneVelLogDescriptor In PWBOLog.Collection
+            For Each log As PACTwareLogDescriptor In PWBOLog.Collection
                 If Not IsFilteredLog(log, Source, SourceType, Destination, DestinationType, MsgClass, TimeStamp) Then
                     AddLog(log, Source, SourceType, Destination, DestinationType, MsgClass, TimeStamp)
                 Else
