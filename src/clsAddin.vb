@@ -102,7 +102,7 @@ Public Class clsAddin
                             End If
                         End If
                     Case PACTwareEnumUserinterfaceType.Dialog
-                        Result1 = New PACTwareUserInterfaceInformation
+                        Result1 = New PACTwareUserInterfaceInformation("ctrlAbout")
                 End Select
 
             Catch ex As System.Exception
@@ -365,7 +365,7 @@ Public Class clsAddin
                         ' Every dialog request gets a fresh GUID, which is returned as its
                         ' reference id.
                         Result1 = clsGuid.GetGuid(False)
-                        PWPOUiKernel.BeginShowModalWindow(Result1, PWPOUiKernel, PACTwareEnumUserinterfaceType.Dialog, "", Nothing, Nothing, Nothing)
+                        PWPOUiKernel.BeginShowModalWindow(Result1, Me, PACTwareEnumUserinterfaceType.Dialog, "", Nothing, Nothing, Nothing)
 
                 End Select
 

@@ -24,7 +24,7 @@ Public Class frmWindow
             MaximizeBox = False
             MinimizeBox = False
             ShowInTaskbar = False
-            StartPosition = FormStartPosition.CenterParent
+            StartPosition = FormStartPosition.CenterScreen
         End If
         content.Source = source
         content.Wnd = Me

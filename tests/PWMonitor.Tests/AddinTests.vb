@@ -1,7 +1,7 @@
 Imports Microsoft.Win32
 Imports PWID.Classes
 
-''' <summary>J1 to J4, J6 and J7: the add-in as the host calls it.</summary>
+''' <summary>J1 to J7: the add-in as the host calls it.</summary>
 Public Class AddinTests
 
     Private Class PlainKernel
@@ -73,6 +73,22 @@ Public Class AddinTests
             OnUi(Sub() run.Window().Close())
             WaitUntil(Function() run.Monitor() Is Nothing And Not run.MenuEntry().Checked, "the monitor to close by its close box")
             Assert.Equal(Nothing, run.Window())
+        End Using
+    End Sub
+
+    <Fact>
+    Public Sub AboutShowsNameVersionAndPath()
+        Using run As New HostRun()
+            StartOnUi(Sub() run.Host.mnHelp.MenuItems(0).PerformClick())
+            WaitUntil(Function() Application.OpenForms.OfType(Of frmWindow)().Any(Function(w) TypeOf w.Content Is PWMonitor.ctrlAbout And w.Visible), "the About window")
+            Dim wnd As frmWindow = OnUi(Function() Application.OpenForms.OfType(Of frmWindow)().Single(Function(w) TypeOf w.Content Is PWMonitor.ctrlAbout))
+            Dim about As PWMonitor.ctrlAbout = CType(wnd.Content, PWMonitor.ctrlAbout)
+            Dim addinFile As Reflection.AssemblyName = GetType(PWMonitor.clsAddin).Assembly.GetName()
+            Assert.Equal({"Trace-Monitor Info", "Trace-Monitor", addinFile.Version.ToString(), GetType(PWMonitor.clsAddin).Assembly.Location},
+                         OnUi(Function() {wnd.Text, about.lblTitle.Text, about.txtVersion.Text, about.txtPath.Text}))
+            Assert.True(OnUi(Function() wnd.AcceptButton Is about.btOK And wnd.CancelButton Is about.btOK))
+            OnUi(Sub() about.btOK.PerformClick())
+            WaitUntil(Function() Not wnd.Visible, "the About window to close")
         End Using
     End Sub
 
