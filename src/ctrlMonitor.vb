@@ -291,7 +291,7 @@ Partial Public Class ctrlMonitor
             ' A "+" line raises depth only after it is written, so the opening line itself is not
             ' indented. Example: "+A" at depth 0 is shown as "+A" and depth becomes 1; "x" is
             ' shown as " x"; "-A" returns depth to 0 and is shown as "-A".
-            If Mid(sMsgClass, 1, 1) = "+" Then
+            If Mid(MsgText, 1, 1) = "+" Then
                 m_StackDepth += 1
             End If
             flxComm.AutoSizeRow(Row.SafeIndex)
@@ -1260,7 +1260,7 @@ ErrorHandler:
 
     ''' <summary>
     ''' IComparer for flxComm.Sort(Me): x and y are grid rows. Rows are ordered by time stamp, and
-    ''' ties are broken by the entry number column compared as strings. The direction comes from the
+    ''' ties are broken by the entry number. The direction comes from the
     ''' Sort flag that BeforeSort sets just before calling Sort.
     ''' </summary>
     Public Function Compare(ByVal x As Object, ByVal y As Object) As Integer Implements System.Collections.IComparer.Compare
@@ -1272,7 +1272,7 @@ ErrorHandler:
         comp2 = y
         'if time stamps are equal, the two grid entries are compared by entry number
         If Date.Compare(flxComm.GetData(comp1.SafeIndex, CCOLTIMESTAMP), flxComm.GetData(comp2.SafeIndex, CCOLTIMESTAMP)) = 0 Then
-            result = CStr(flxComm.GetData(comp1.SafeIndex, CCOLENTRYNUMBER)).CompareTo(CStr(flxComm.GetData(comp2.SafeIndex, CCOLENTRYNUMBER)))
+            result = CInt(flxComm.GetData(comp1.SafeIndex, CCOLENTRYNUMBER)).CompareTo(CInt(flxComm.GetData(comp2.SafeIndex, CCOLENTRYNUMBER)))
         Else
             result = CDate(flxComm.GetData(comp1.SafeIndex, CCOLTIMESTAMP)).CompareTo(CDate(flxComm.GetData(comp2.SafeIndex, CCOLTIMESTAMP)))
         End If

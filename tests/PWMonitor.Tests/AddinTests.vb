@@ -45,9 +45,7 @@ Public Class AddinTests
 
     <Fact>
     Public Sub OpenShowsTheMonitorWithItsSettings()
-        Registry.CurrentUser.DeleteSubKeyTree(SETTINGSKEY, False)
-        Registry.CurrentUser.CreateSubKey(SETTINGSKEY).SetValue("ColumnSourceWidth", "200")
-        Using run As New HostRun(keepSettings:=True)
+        Using run As New HostRun("ColumnSourceWidth=200")
             Dim monitor As PWMonitor.ctrlMonitor = run.OpenMonitor()
             Assert.Equal("Trace-Monitor", OnUi(Function() run.Window().Text))
             Assert.Equal(200, OnUi(Function() monitor.flxComm.Cols("Source").Width))

@@ -1,3 +1,5 @@
+Imports Microsoft.Win32
+
 ''' <summary>
 ''' A host stand-in started on the tests' UI thread as its program starts it, loading the add-in
 ''' beside the tests; disposing closes it as a user closes the host.
@@ -7,8 +9,8 @@ Friend Class HostRun
 
     Friend ReadOnly Host As frmHost
 
-    Friend Sub New(Optional ByVal keepSettings As Boolean = False)
-        If Not keepSettings Then Microsoft.Win32.Registry.CurrentUser.DeleteSubKeyTree(SETTINGSKEY, False)
+    ''' <summary>Starts with the add-in's stored settings as they are.</summary>
+    Friend Sub New(ByVal keepSettings As Boolean)
         Host = OnUi(Function()
                         Dim folder As String = AppDomain.CurrentDomain.BaseDirectory
                         Dim h As New frmHost(IO.Path.Combine(folder, "PWMonitor.dll"), folder)
@@ -17,6 +19,21 @@ Friend Class HostRun
                     End Function)
         WaitUntil(Function() MenuEntry() IsNot Nothing, "the add-in's menu entry")
     End Sub
+
+    ''' <summary>Starts with no stored settings but these "name=value" pairs.</summary>
+    Friend Sub New(ByVal ParamArray settings As String())
+        Me.New(StoreSettings(settings))
+    End Sub
+
+    Private Shared Function StoreSettings(ByVal settings As String()) As Boolean
+        Registry.CurrentUser.DeleteSubKeyTree(SETTINGSKEY, False)
+        Using key As RegistryKey = Registry.CurrentUser.CreateSubKey(SETTINGSKEY)
+            For Each setting As String In settings
+                key.SetValue(setting.Substring(0, setting.IndexOf("="c)), setting.Substring(setting.IndexOf("="c) + 1))
+            Next
+        End Using
+        Return True
+    End Function
 
     Friend ReadOnly Property Addin As IPACTwareAddinKernel
         Get

@@ -66,4 +66,52 @@ Friend Module Ui
         Return Nothing
     End Function
 
+    ''' <summary>The texts of a column's visible data rows, as the grid shows them.</summary>
+    Friend Function Cells(ByVal grid As C1.Win.C1FlexGrid.C1FlexGrid, ByVal col As String) As String()
+        Return OnUi(Function() Enumerable.Range(1, grid.Rows.Count - 1).Where(Function(r) grid.Rows(r).Visible).Select(Function(r) CStr(grid.GetData(r, col))).ToArray())
+    End Function
+
+    ''' <summary>Calls a control's protected On... method, as Windows does for a user's mouse.</summary>
+    Friend Sub Raise(ByVal target As Object, ByVal name As String, ByVal args As EventArgs)
+        target.GetType().GetMethod("On" & name, Reflection.BindingFlags.NonPublic Or Reflection.BindingFlags.Instance, Nothing, {args.GetType()}, Nothing).Invoke(target, {args})
+    End Sub
+
+    Friend Sub Mouse(ByVal target As Control, ByVal name As String, ByVal x As Integer, ByVal y As Integer, Optional ByVal button As MouseButtons = MouseButtons.Left)
+        Raise(target, name, New MouseEventArgs(button, 1, x, y, 0))
+    End Sub
+
+    ''' <summary>Clicks the grid at x in a row: the header row is 17 high, and so is each data row.</summary>
+    Friend Sub ClickGrid(ByVal grid As Control, ByVal x As Integer, ByVal row As Integer)
+        Mouse(grid, "MouseDown", x, 17 * row + 8)
+        Mouse(grid, "MouseUp", x, 17 * row + 8)
+    End Sub
+
+    ''' <summary>The left edge of a column of the grid, after the visible columns before it.</summary>
+    Friend Function ColumnLeft(ByVal grid As C1.Win.C1FlexGrid.C1FlexGrid, ByVal col As String) As Integer
+        Return OnUi(Function() Enumerable.Range(0, grid.Cols(col).Index).Where(Function(i) grid.Cols(i).Visible).Sum(Function(i) grid.Cols(i).Width))
+    End Function
+
+    ''' <summary>
+    ''' Clicks the button, types a file name into the file dialog that it opens and clicks the
+    ''' dialog's Save or Open button; returns when the button's work is done.
+    ''' </summary>
+    Friend Sub AnswerFileDialog(ByVal button As Button, ByVal fileName As String)
+        Dim click As IAsyncResult = Invoker().BeginInvoke(New Action(AddressOf button.PerformClick))
+        Dim dialog As Func(Of Form) = Function() Application.OpenForms.OfType(Of Form)().FirstOrDefault(Function(f) f.Visible And (f.Text = "Save As" Or f.Text = "Open"))
+        WaitUntil(Function() dialog() IsNot Nothing, "the file dialog")
+        OnUi(Sub()
+                 Dim form As Form = dialog()
+                 form.Controls.OfType(Of ComboBox)().Where(Function(c) c.GetType() Is GetType(ComboBox)).OrderBy(Function(c) c.Top).First().Text = fileName
+                 form.Controls.OfType(Of Button)().First(Function(b) b.Text = form.Text.Replace(" As", "")).PerformClick()
+             End Sub)
+        Invoker().EndInvoke(click)
+    End Sub
+
+    ''' <summary>Waits for a message box and clicks its OK.</summary>
+    Friend Sub AnswerMessageBox()
+        Dim box As Func(Of Form) = Function() Application.OpenForms.OfType(Of Form)().FirstOrDefault(Function(f) f.Visible And f.GetType().Name = "MessageBoxForm")
+        WaitUntil(Function() box() IsNot Nothing, "the message box")
+        OnUi(Sub() box().Controls.OfType(Of Button)().First(Function(b) b.Text = "OK").PerformClick())
+    End Sub
+
 End Module
