@@ -23,7 +23,7 @@ Public Class clsLog
         SyncLock m_Entries
             m_Entries.Clear()
         End SyncLock
-        RaiseEvent ClearEvent(Me, New PACTwareEventActionBaseArgs(refid))
+        RaiseEvent ClearEvent(Me, New PACTwareEventActionBaseArgs())
         result.SetAsCompleted(True, False)
         Return result
     End Function

@@ -55,7 +55,7 @@ Public Class frmHost
                         m_MenuItems(addin) = New List(Of MenuItem)
                         m_MenuRequests(addin) = 0
                         m_HelpItems(addin) = mnHelp.MenuItems.Add(CType(addin, IPACTwareInfomation).Name, Sub() StartApplication(addin, PACTwareEnumUserinterfaceType.Dialog, ""))
-                        AddHandler addin.MenuChangedEvent, Sub(sender, args) Kernel.OnUi(Sub() RefreshMenu(addin))
+                        AddHandler addin.MenuChangedEvent, Sub(sender, args) If args.MenuTyp = PACTwareEnumMenuTyp.MainMenu Then Kernel.OnUi(Sub() RefreshMenu(addin))
                         RefreshMenu(addin)
                     End If
                 Catch ex As Exception

@@ -158,11 +158,10 @@ Namespace PWID.Classes
     Public Class PACTwareUserInterfaceInformation
         ''' <summary>The class name of the control to show, in the source's assembly.</summary>
         Public ReadOnly Property ControlName As String
-        Public ReadOnly Property DisplayTyp As PACTwareEnumWindowDisplayTyp
 
+        ' displayTyp is not used by this stand-in, which shows no WPF windows.
         Public Sub New(Optional ByVal controlName As String = "", Optional ByVal displayTyp As PACTwareEnumWindowDisplayTyp = PACTwareEnumWindowDisplayTyp.Default)
             Me.ControlName = controlName
-            Me.DisplayTyp = displayTyp
         End Sub
     End Class
 
@@ -176,11 +175,6 @@ Namespace PWID.EventArgs
 
     Public Class PACTwareEventActionBaseArgs
         Inherits PACTwareEventBaseArgs
-        Public ReadOnly Property RefId As String
-
-        Public Sub New(ByVal refid As String)
-            Me.RefId = refid
-        End Sub
     End Class
 
     Public Class PACTwareEventLogDescriptorArgs
@@ -195,11 +189,10 @@ Namespace PWID.EventArgs
     Public Class PACTwareEventMenuChangedArgs
         Inherits PACTwareEventBaseArgs
         Public ReadOnly Property MenuTyp As PACTwareEnumMenuTyp
-        Public ReadOnly Property Node As IPACTwareProjectNode
 
+        ' node is not used by this stand-in.
         Public Sub New(ByVal menuTyp As PACTwareEnumMenuTyp, ByVal node As IPACTwareProjectNode)
             Me.MenuTyp = menuTyp
-            Me.Node = node
         End Sub
     End Class
 

@@ -68,11 +68,10 @@ End Class
 
 Public Class ActionParameter
     Public ReadOnly Property AsyncResult As IAsyncResult
-    Public ReadOnly Property Id As String
 
+    ' id is not used by this stand-in.
     Public Sub New(ByVal asyncResult As IAsyncResult, ByVal id As String)
         Me.AsyncResult = asyncResult
-        Me.Id = id
     End Sub
 End Class
 

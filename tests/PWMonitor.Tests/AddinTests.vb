@@ -1,4 +1,3 @@
-Imports Microsoft.Win32
 Imports PWID.Classes
 
 ''' <summary>J1 to J7: the add-in as the host calls it.</summary>
@@ -10,10 +9,6 @@ Public Class AddinTests
 
     Private Shared Function GetMenu(ByVal addin As IPACTwareAddinKernel, ByVal typ As PACTwareEnumMenuTyp) As IList(Of PACTwareMenuItem)
         Return addin.EndGetMenu(addin.BeginGetMenu(typ, Nothing, Nothing, Nothing))
-    End Function
-
-    Private Shared Function Setting(ByVal name As String) As String
-        Return CStr(Registry.CurrentUser.OpenSubKey(SETTINGSKEY).GetValue(name))
     End Function
 
     <Fact>
@@ -77,7 +72,7 @@ Public Class AddinTests
     <Fact>
     Public Sub AboutShowsNameVersionAndPath()
         Using run As New HostRun()
-            StartOnUi(Sub() run.Host.mnHelp.MenuItems(0).PerformClick())
+            Dim click As IAsyncResult = StartOnUi(Sub() run.Host.mnHelp.MenuItems(0).PerformClick())
             WaitUntil(Function() Application.OpenForms.OfType(Of frmWindow)().Any(Function(w) TypeOf w.Content Is PWMonitor.ctrlAbout And w.Visible), "the About window")
             Dim wnd As frmWindow = OnUi(Function() Application.OpenForms.OfType(Of frmWindow)().Single(Function(w) TypeOf w.Content Is PWMonitor.ctrlAbout))
             Dim about As PWMonitor.ctrlAbout = CType(wnd.Content, PWMonitor.ctrlAbout)
@@ -86,7 +81,8 @@ Public Class AddinTests
                          OnUi(Function() {wnd.Text, about.lblTitle.Text, about.txtVersion.Text, about.txtPath.Text}))
             Assert.True(OnUi(Function() wnd.AcceptButton Is about.btOK And wnd.CancelButton Is about.btOK))
             OnUi(Sub() about.btOK.PerformClick())
-            WaitUntil(Function() Not wnd.Visible, "the About window to close")
+            Finish(click)
+            Assert.False(OnUi(Function() wnd.Visible))
         End Using
     End Sub
 

@@ -1,14 +1,9 @@
-Imports Microsoft.Win32
-
 ''' <summary>J14, J16 and J18: the settings dialog, the column menu and the message properties.</summary>
 Public Class DialogTests
 
-    Private Shared Function Setting(ByVal name As String) As Object
-        Return Registry.CurrentUser.OpenSubKey(SETTINGSKEY).GetValue(name)
-    End Function
-
-    Private Shared Function OpenSettings(ByVal monitor As PWMonitor.ctrlMonitor) As PWMonitor.frmMonitorSettings
-        StartOnUi(Sub() monitor.btSettings.PerformClick())
+    ''' <summary>Clicks the monitor's settings button; click ends when the dialog has closed.</summary>
+    Private Shared Function OpenSettings(ByVal monitor As PWMonitor.ctrlMonitor, ByRef click As IAsyncResult) As PWMonitor.frmMonitorSettings
+        click = StartOnUi(Sub() monitor.btSettings.PerformClick())
         Return WaitForForm(Of PWMonitor.frmMonitorSettings)()
     End Function
 
@@ -19,7 +14,8 @@ Public Class DialogTests
             run.Feed("Info;A;;one", "Info;A;;two")
             WaitUntil(Function() monitor.flxComm.Rows.Count = 3, "two rows")
             OnUi(Sub() monitor.rdModeShow.PerformClick())
-            Dim settings As PWMonitor.frmMonitorSettings = OpenSettings(monitor)
+            Dim click As IAsyncResult = Nothing
+            Dim settings As PWMonitor.frmMonitorSettings = OpenSettings(monitor, click)
             Assert.True(OnUi(Function() settings.TabControl1.SelectedTab Is settings.tbpDispMode And settings.txtRecMaxLogLength.Text = "7" And settings.chkDispMsgTrace.Checked))
 
             Dim first As Date = OnUi(Function() CDate(monitor.flxComm.GetData(1, "TimeStamp")))
@@ -32,14 +28,14 @@ Public Class DialogTests
             OnUi(Sub() settings.chkDispTimeSpan.Checked = False)
             OnUi(Sub() settings.chkDispMsgTrace.Checked = False)
             OnUi(Sub() settings.btOK.PerformClick())
-            WaitUntil(Function() Not settings.Visible, "the dialog to close")
+            Finish(click)
             Assert.Equal(" 0", Setting("DispMsgTrace"))
             Assert.Empty(Cells(monitor.flxComm, "MsgText"))
 
-            settings = OpenSettings(monitor)
+            settings = OpenSettings(monitor, click)
             OnUi(Sub() settings.txtRecMaxLogLength.Text = "9")
             OnUi(Sub() settings.btCancel.PerformClick())
-            WaitUntil(Function() Not settings.Visible, "the dialog to close")
+            Finish(click)
             Assert.Equal("7", Setting("RecMaxLogLen"))
         End Using
     End Sub
@@ -47,13 +43,15 @@ Public Class DialogTests
     <Fact>
     Public Sub SettingsOkWithBadValuesMarksThemAndStaysOpen()
         Using run As New HostRun()
-            Dim settings As PWMonitor.frmMonitorSettings = OpenSettings(run.OpenMonitor())
+            Dim click As IAsyncResult = Nothing
+            Dim settings As PWMonitor.frmMonitorSettings = OpenSettings(run.OpenMonitor(), click)
             OnUi(Sub()
                      settings.regexDispDest.Text = "x)"
                      settings.txtRecMaxLogLength.Text = "1.5"
                  End Sub)
-            StartOnUi(Sub() settings.btOK.PerformClick())
+            Dim ok As IAsyncResult = StartOnUi(Sub() settings.btOK.PerformClick())
             AnswerMessageBox()
+            Finish(ok)
             Assert.True(OnUi(Function() settings.Visible And Not settings.regexDispDest.Valid And settings.regexRecSource.Valid And settings.txtRecMaxLogLength.BackColor = Color.Red))
             Assert.True(OnUi(Function() settings.TabControl1.SelectedTab Is settings.tbpDispMode))
             Assert.Null(Setting("DispRegExDest"))
@@ -64,7 +62,7 @@ Public Class DialogTests
                  End Sub)
             Assert.Equal(SystemColors.Window, OnUi(Function() settings.txtRecMaxLogLength.BackColor))
             OnUi(Sub() settings.btOK.PerformClick())
-            WaitUntil(Function() Not settings.Visible, "the dialog to close")
+            Finish(click)
             Assert.Equal({"x", "4"}, {Setting("DispRegExDest"), Setting("RecMaxLogLen")})
         End Using
     End Sub
@@ -109,10 +107,10 @@ Public Class DialogTests
             Dim grid As C1.Win.C1FlexGrid.C1FlexGrid = monitor.flxComm
             run.Feed("Info;Dev;;first", "Critical;Frame;Dev;second", "Warning;Dev;;third")
             WaitUntil(Function() grid.Rows.Count = 4, "three rows")
-            StartOnUi(Sub()
-                          ClickGrid(grid, 20, 1)
-                          Raise(grid, "DoubleClick", EventArgs.Empty)
-                      End Sub)
+            Dim click As IAsyncResult = StartOnUi(Sub()
+                                                      ClickGrid(grid, 20, 1)
+                                                      Raise(grid, "DoubleClick", EventArgs.Empty)
+                                                  End Sub)
             Dim props As PWMonitor.frmMsgProperties = WaitForForm(Of PWMonitor.frmMsgProperties)()
             Dim shown As Func(Of String()) = Function() OnUi(Function() {props.txtSource.Text, props.txtDestination.Text, props.txtMsgClass.Text, props.txtMsgText.Text, props.btPrev.Enabled.ToString(), props.btNext.Enabled.ToString()})
             Assert.Equal({"Dev", "", "Trace", "first", "False", "True"}, shown())
@@ -130,7 +128,7 @@ Public Class DialogTests
             OnUi(Sub() props.btExpand.PerformClick())
             Assert.False(OnUi(Function() props.pnlExpand.Visible))
             OnUi(Sub() props.btClose.PerformClick())
-            WaitUntil(Function() Not props.Visible, "the dialog to close")
+            Finish(click)
         End Using
     End Sub
 

@@ -26,8 +26,11 @@ Friend Class HostRun
     End Sub
 
     Private Shared Function StoreSettings(ByVal settings As String()) As Boolean
-        Registry.CurrentUser.DeleteSubKeyTree(SETTINGSKEY, False)
+        ' Values are deleted, not the key: Mono keeps one handler a key and writes it later.
         Using key As RegistryKey = Registry.CurrentUser.CreateSubKey(SETTINGSKEY)
+            For Each name As String In key.GetValueNames()
+                key.DeleteValue(name)
+            Next
             For Each setting As String In settings
                 key.SetValue(setting.Substring(0, setting.IndexOf("="c)), setting.Substring(setting.IndexOf("="c) + 1))
             Next

@@ -38,9 +38,20 @@ Friend Module Ui
     End Sub
 
     ''' <summary>Starts work on the UI thread without waiting, for work that opens a modal dialog.</summary>
-    Friend Sub StartOnUi(ByVal work As Action)
-        Invoker().BeginInvoke(work)
+    Friend Function StartOnUi(ByVal work As Action) As IAsyncResult
+        Return Invoker().BeginInvoke(work)
+    End Function
+
+    ''' <summary>Waits until work started by StartOnUi is done.</summary>
+    Friend Sub Finish(ByVal started As IAsyncResult)
+        Invoker().EndInvoke(started)
     End Sub
+
+    Friend Function Setting(ByVal name As String) As Object
+        Using key As Microsoft.Win32.RegistryKey = Microsoft.Win32.Registry.CurrentUser.OpenSubKey(SETTINGSKEY)
+            Return key.GetValue(name)
+        End Using
+    End Function
 
     Friend Sub WaitUntil(ByVal condition As Func(Of Boolean), ByVal what As String)
         Dim limit As Date = Now.AddSeconds(15)
