@@ -134,13 +134,6 @@ Namespace C1.Win.C1FlexGrid
         End Sub
 
         Private Sub StoreData(row As Integer, c As Column, value As Object)
-            If row > 0 AndAlso c.DataType IsNot Nothing AndAlso value IsNot Nothing AndAlso Not c.DataType.IsInstanceOfType(value) Then
-                Try
-                    value = Convert.ChangeType(value, c.DataType, CultureInfo.CurrentCulture)
-                Catch ex As Exception When TypeOf ex Is FormatException OrElse TypeOf ex Is InvalidCastException
-                    ' Values that do not convert are kept as given.
-                End Try
-            End If
             Rows(row).SetValue(CellKind.Data, c.Key, value)
             Changed(False)
         End Sub

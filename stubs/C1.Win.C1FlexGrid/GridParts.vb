@@ -226,7 +226,7 @@ Namespace C1.Win.C1FlexGrid
             End Set
         End Property
 
-        ' When set, SetData converts values of other types to it where it can.
+        ' The type of the column's values, from ColumnInfo.
         Public Property DataType As Type
 
         ' Moves the column to position newIndex; the columns between shift by one.
