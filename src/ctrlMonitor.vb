@@ -863,7 +863,7 @@ Partial Public Class ctrlMonitor
                 End If
             Else
                 'log is filtered
-                m_nFiltered += 1
+                Threading.Interlocked.Increment(m_nFiltered)
             End If
         Catch ex As Exception
         End Try
@@ -1000,8 +1000,9 @@ Partial Public Class ctrlMonitor
         FileClose(nFile)
         Exit Sub
 
-' Any error ends the save silently. The file is closed and a partially written file stays on disk.
+' Any error ends the save with a message. The file is closed and a partially written file stays on disk.
 ErrorHandler:
+        MsgBox(Err.Description, MsgBoxStyle.Exclamation)
         On Error Resume Next
         FileClose(nFile)
         On Error GoTo 0
@@ -1170,6 +1171,7 @@ ErrorHandler:
                 rdModeSave_CheckedChanged(rdModeSave, New System.EventArgs())
             End If
         End If
+        FormSettings.Dispose()
     End Sub
 
     ''' <summary>
@@ -1454,10 +1456,12 @@ ErrorHandler:
 
     ''' <summary>
     ''' Subscribes to live logs, then replays the logs already collected so messages from before the
-    ''' control existed appear. This runs on the UI thread, so AddLog is called directly.
+    ''' control existed appear. This runs on the UI thread, so AddLog is called directly. A recreated
+    ''' handle keeps the subscription and the rows it has.
     ''' </summary>
     Protected Overrides Sub OnHandleCreated(ByVal e As System.EventArgs)
         MyBase.OnHandleCreated(e)
+        If RecreatingHandle Then Exit Sub
         Dim Source As String = ""
         Dim SourceType As PACTwareEnumObjectTyp = Nothing
         Dim Destination As String = ""

@@ -138,8 +138,8 @@ Friend Class frmMonitorSettings
         bValidData = True
 
         ' Every check runs so all bad fields get marked, but only the first failure picks the tab
-        ' shown. The order is record source, record destination, display source, display
-        ' destination, then max log length.
+        ' shown. The order is record source, record destination, record text, display source,
+        ' display destination, display text, then max log length.
         If Not IsValidRegExPattern(regexRecSource.Text) Then
             regexRecSource.Valid = False
             If bValidData Then TabControl1.SelectedTab = tbpRecMode
@@ -152,6 +152,12 @@ Friend Class frmMonitorSettings
             bValidData = False
         End If
 
+        If Not IsValidRegExPattern(regexRecMsgText.Text) Then
+            regexRecMsgText.Valid = False
+            If bValidData Then TabControl1.SelectedTab = tbpRecMode
+            bValidData = False
+        End If
+
         If Not IsValidRegExPattern(regexDispSource.Text) Then
             regexDispSource.Valid = False
             If bValidData Then TabControl1.SelectedTab = tbpDispMode
@@ -160,6 +166,12 @@ Friend Class frmMonitorSettings
 
         If Not IsValidRegExPattern(regexDispDest.Text) Then
             regexDispDest.Valid = False
+            If bValidData Then TabControl1.SelectedTab = tbpDispMode
+            bValidData = False
+        End If
+
+        If Not IsValidRegExPattern(regexDispMsgText.Text) Then
+            regexDispMsgText.Valid = False
             If bValidData Then TabControl1.SelectedTab = tbpDispMode
             bValidData = False
         End If

@@ -79,9 +79,9 @@ Module modDebug
             mb = st.GetMethod
             ShowData(PROT_ERROR, Space(m_StackDepth) & "ERROR: " & exp.Message)
 
-            If modGlobalVariables.PWBOError IsNot Nothing Then 'PWBOError is possibly not initialized yet in case of calling this method on startup
+            If modGlobalVariables.PWBOLog IsNot Nothing Then 'PWBOLog is possibly not initialized yet in case of calling this method on startup
                 Try
-                    modGlobalVariables.PWBOError.Add(m_DebugClass, "!!!!! Unhandled PACTware Exception !!!!" & vbCrLf & vbCrLf & "METHOD: " & mb.ReflectedType.Name & "->" & mb.Name & vbCrLf & "ERROR : " & exp.ToString)
+                    modGlobalVariables.PWBOLog.Add(m_DebugClass, PACTwareEnumLogTyp.DEBUG_ERROR, "!!!!! Unhandled PACTware Exception !!!!" & vbCrLf & vbCrLf & "METHOD: " & mb.ReflectedType.Name & "->" & mb.Name & vbCrLf & "ERROR : " & exp.ToString)
                 Catch
                     ErrorInPWBampMsgBox = False
                 End Try
@@ -89,8 +89,7 @@ Module modDebug
                 ErrorInPWBampMsgBox = False
             End If
 
-            ' The message box appears only when the host error list is missing or rejected the
-            ' entry.
+            ' The message box appears only when the host log is missing or rejected the entry.
             If ErrorInPWBampMsgBox = False Then
                 MsgBox("!!!!! Unhandled PACTware Exception !!!!" & vbCrLf & vbCrLf & "METHOD: " & mb.ReflectedType.Name & "->" & mb.Name & vbCrLf & "ERROR : " & exp.ToString, MsgBoxStyle.Information)
             End If

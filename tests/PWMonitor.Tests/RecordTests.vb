@@ -61,8 +61,15 @@ Public Class RecordTests
     Public Sub OpeningReplaysTheHostsLogFiltered()
         Using run As New HostRun()
             run.Feed("Info;A;;one", "Debug;A;;hidden", "Warning;A;;two")
-            Dim grid As C1.Win.C1FlexGrid.C1FlexGrid = run.OpenMonitor().flxComm
-            Assert.Equal({"one", "two"}, Cells(grid, "MsgText"))
+            Dim monitor As PWMonitor.ctrlMonitor = run.OpenMonitor()
+            Assert.Equal({"one", "two"}, Cells(monitor.flxComm, "MsgText"))
+
+            ' A new window handle, as after re-docking, neither replays nor subscribes again.
+            OnUi(Sub() GetType(Control).GetMethod("RecreateHandle", Reflection.BindingFlags.NonPublic Or Reflection.BindingFlags.Instance).Invoke(monitor, Nothing))
+            run.Feed("Info;A;;three")
+            WaitUntil(Function() monitor.flxComm.Rows.Count > 3, "the third entry")
+            OnUi(Sub() Application.DoEvents())
+            Assert.Equal({"one", "two", "three"}, Cells(monitor.flxComm, "MsgText"))
         End Using
     End Sub
 
