@@ -107,7 +107,7 @@ Friend Module Ui
     ''' dialog's Save or Open button; returns when the button's work is done.
     ''' </summary>
     Friend Sub AnswerFileDialog(ByVal button As Button, ByVal fileName As String)
-        Dim click As IAsyncResult = Invoker().BeginInvoke(New Action(AddressOf button.PerformClick))
+        Dim click As IAsyncResult = StartOnUi(AddressOf button.PerformClick)
         Dim dialog As Func(Of Form) = Function() Application.OpenForms.OfType(Of Form)().FirstOrDefault(Function(f) f.Visible And (f.Text = "Save As" Or f.Text = "Open"))
         WaitUntil(Function() dialog() IsNot Nothing, "the file dialog")
         OnUi(Sub()
@@ -115,7 +115,7 @@ Friend Module Ui
                  form.Controls.OfType(Of ComboBox)().Where(Function(c) c.GetType() Is GetType(ComboBox)).OrderBy(Function(c) c.Top).First().Text = fileName
                  form.Controls.OfType(Of Button)().First(Function(b) b.Text = form.Text.Replace(" As", "")).PerformClick()
              End Sub)
-        Invoker().EndInvoke(click)
+        Finish(click)
     End Sub
 
     ''' <summary>Waits for a message box and clicks its OK.</summary>
