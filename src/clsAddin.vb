@@ -143,9 +143,9 @@ Public Class clsAddin
 
     Protected Overrides ReadOnly Property IPACTwareDescriptor_Id As String
         Get
-            ' The registry path used in ActionUnload and UIKernel_InitialiseFinished contains
-            ' the same literal.
-            Return "{F6B6122F-C519-435b-97BB-0A88F5E0FC44}"
+            ' CSETTINGS, the settings key used in ActionUnload and UIKernel_InitialiseFinished,
+            ' contains the same GUID.
+            Return CCLASSID_ADDIN
         End Get
     End Property
 
@@ -446,9 +446,8 @@ Public Class clsAddin
                 End If
 
                 ' This key and value name must match the ones read in
-                ' UIKernel_InitialiseFinished. Both use the same literal as
-                ' IPACTwareDescriptor_Id.
-                clsRegistry.SaveSettingExt("Software\PACTware\PACTware 4.0\", "Settings\{F6B6122F-C519-435b-97BB-0A88F5E0FC44}", "frmMonitor", RegistryValueStr)
+                ' UIKernel_InitialiseFinished.
+                clsRegistry.SaveSettingExt(CREGPATH, CSETTINGS, "frmMonitor", RegistryValueStr)
                 ' Detaches the handler before PWPOUiKernel is cleared.
                 ' UIKernel_InitialiseFinished uses PWPOUiKernel and must not run on this
                 ' instance afterwards.
@@ -505,7 +504,7 @@ Public Class clsAddin
             PWDebug.TraceIn()
 
             ' Fenster wieder öffnen?
-            If Val(clsRegistry.GetSettingExt("Software\PACTware\PACTware 4.0\", "Settings\{F6B6122F-C519-435b-97BB-0A88F5E0FC44}", "frmMonitor", "0")) <> 0 Then
+            If Val(clsRegistry.GetSettingExt(CREGPATH, CSETTINGS, "frmMonitor", "0")) <> 0 Then
                 ' Passes CUIMONITORLOAD, the only window typinfo that
                 ' ActionGetUserInterfaceInfo answers with the monitor control.
                 PWPOUiKernel.BeginShowWindow(clsGuid.GetGuid(False), Me, PACTwareEnumUserinterfaceType.Window, CUIMONITORLOAD, Nothing, Nothing)

@@ -159,37 +159,37 @@ Partial Public Class ctrlMonitor
     ''' </summary>
     Private Sub GetMonitorSettings()
         'read filter from registry 
-        m_RecFilterRegExSource = clsRegistry.GetSettingExt("Software\PACTware\PACTware 4.0\", "Settings\{F6B6122F-C519-435b-97BB-0A88F5E0FC44}", "RecRegExSource", "")
-        m_RecFilterRegExDest = clsRegistry.GetSettingExt("Software\PACTware\PACTware 4.0\", "Settings\{F6B6122F-C519-435b-97BB-0A88F5E0FC44}", "RecRegExDestination", "")
-        m_DispFilterRegExSource = clsRegistry.GetSettingExt("Software\PACTware\PACTware 4.0\", "Settings\{F6B6122F-C519-435b-97BB-0A88F5E0FC44}", "DispRegExSource", "")
-        m_DispFilterRegExDest = clsRegistry.GetSettingExt("Software\PACTware\PACTware 4.0\", "Settings\{F6B6122F-C519-435b-97BB-0A88F5E0FC44}", "DispRegExDest", "")
+        m_RecFilterRegExSource = clsRegistry.GetSettingExt(CREGPATH, CSETTINGS, CRECREGEXSOURCE, "")
+        m_RecFilterRegExDest = clsRegistry.GetSettingExt(CREGPATH, CSETTINGS, CRECREGEXDEST, "")
+        m_DispFilterRegExSource = clsRegistry.GetSettingExt(CREGPATH, CSETTINGS, CDISPREGEXSOURCE, "")
+        m_DispFilterRegExDest = clsRegistry.GetSettingExt(CREGPATH, CSETTINGS, CDISPREGEXDEST, "")
 
-        m_RecMsgDebug = Val(clsRegistry.GetSettingExt("Software\PACTware\PACTware 4.0\", "Settings\{F6B6122F-C519-435b-97BB-0A88F5E0FC44}", "RecMsgDebug", "0")) <> 0
-        m_RecMsgTrace = Val(clsRegistry.GetSettingExt("Software\PACTware\PACTware 4.0\", "Settings\{F6B6122F-C519-435b-97BB-0A88F5E0FC44}", "RecMsgTrace", "1")) <> 0
-        m_RecMsgError = Val(clsRegistry.GetSettingExt("Software\PACTware\PACTware 4.0\", "Settings\{F6B6122F-C519-435b-97BB-0A88F5E0FC44}", "RecMsgError", "1")) <> 0
-        m_RecMsgFDTCall = Val(clsRegistry.GetSettingExt("Software\PACTware\PACTware 4.0\", "Settings\{F6B6122F-C519-435b-97BB-0A88F5E0FC44}", "RecMsgFDTCall", "0")) <> 0
-        m_RecMsgCom = Val(clsRegistry.GetSettingExt("Software\PACTware\PACTware 4.0\", "Settings\{F6B6122F-C519-435b-97BB-0A88F5E0FC44}", "RecMsgCom", "0")) <> 0
+        m_RecMsgDebug = Val(clsRegistry.GetSettingExt(CREGPATH, CSETTINGS, CRECMSGDEBUG, "0")) <> 0
+        m_RecMsgTrace = Val(clsRegistry.GetSettingExt(CREGPATH, CSETTINGS, CRECMSGTRACE, "1")) <> 0
+        m_RecMsgError = Val(clsRegistry.GetSettingExt(CREGPATH, CSETTINGS, CRECMSGERROR, "1")) <> 0
+        m_RecMsgFDTCall = Val(clsRegistry.GetSettingExt(CREGPATH, CSETTINGS, CRECMSGFDTCALL, "0")) <> 0
+        m_RecMsgCom = Val(clsRegistry.GetSettingExt(CREGPATH, CSETTINGS, CRECMSGCOMM, "0")) <> 0
 
-        m_DispMsgDebug = Val(clsRegistry.GetSettingExt("Software\PACTware\PACTware 4.0\", "Settings\{F6B6122F-C519-435b-97BB-0A88F5E0FC44}", "DispMsgDebug", "0")) <> 0
-        m_DispMsgTrace = Val(clsRegistry.GetSettingExt("Software\PACTware\PACTware 4.0\", "Settings\{F6B6122F-C519-435b-97BB-0A88F5E0FC44}", "DispMsgTrace", "1")) <> 0
-        m_DispMsgError = Val(clsRegistry.GetSettingExt("Software\PACTware\PACTware 4.0\", "Settings\{F6B6122F-C519-435b-97BB-0A88F5E0FC44}", "DispMsgError", "1")) <> 0
-        m_DispMsgFDTCall = Val(clsRegistry.GetSettingExt("Software\PACTware\PACTware 4.0\", "Settings\{F6B6122F-C519-435b-97BB-0A88F5E0FC44}", "DispMsgFDTCall", "0")) <> 0
-        m_DispMsgCom = Val(clsRegistry.GetSettingExt("Software\PACTware\PACTware 4.0\", "Settings\{F6B6122F-C519-435b-97BB-0A88F5E0FC44}", "DispMsgCom", "0")) <> 0
+        m_DispMsgDebug = Val(clsRegistry.GetSettingExt(CREGPATH, CSETTINGS, CDISPMSGDEBUG, "0")) <> 0
+        m_DispMsgTrace = Val(clsRegistry.GetSettingExt(CREGPATH, CSETTINGS, CDISPMSGTRACE, "1")) <> 0
+        m_DispMsgError = Val(clsRegistry.GetSettingExt(CREGPATH, CSETTINGS, CDISPMSGERROR, "1")) <> 0
+        m_DispMsgFDTCall = Val(clsRegistry.GetSettingExt(CREGPATH, CSETTINGS, CDISPMSGFDTCALL, "0")) <> 0
+        m_DispMsgCom = Val(clsRegistry.GetSettingExt(CREGPATH, CSETTINGS, CDISPMSGCOMM, "0")) <> 0
 
-        m_RecFilterRegExMsgText = clsRegistry.GetSettingExt("Software\PACTware\PACTware 4.0\", "Settings\{F6B6122F-C519-435b-97BB-0A88F5E0FC44}", "RecRegExMsgText", "")
-        m_DispFilterRegExMsgText = clsRegistry.GetSettingExt("Software\PACTware\PACTware 4.0\", "Settings\{F6B6122F-C519-435b-97BB-0A88F5E0FC44}", "DispRegExMsgText", "")
+        m_RecFilterRegExMsgText = clsRegistry.GetSettingExt(CREGPATH, CSETTINGS, CRECREGEXMSGTEXT, "")
+        m_DispFilterRegExMsgText = clsRegistry.GetSettingExt(CREGPATH, CSETTINGS, CDISPREGEXMSGTEXT, "")
 
-        m_DispFilterTimeStamp = Val(clsRegistry.GetSettingExt("Software\PACTware\PACTware 4.0\", "Settings\{F6B6122F-C519-435b-97BB-0A88F5E0FC44}", "DispFilterTimeStamp", "0")) <> 0
+        m_DispFilterTimeStamp = Val(clsRegistry.GetSettingExt(CREGPATH, CSETTINGS, CDISPTIMESTAMP, "0")) <> 0
         ' Date and time are stored separately and parsed in the current culture. Milliseconds are
         ' dropped when combined, and a missing value defaults to now.
-        Dim Date_Renamed As Date = DateValue(clsRegistry.GetSettingExt("Software\PACTware\PACTware 4.0\", "Settings\{F6B6122F-C519-435b-97BB-0A88F5E0FC44}", "DispStartDate", FormatDateTime(Now, DateFormat.ShortDate)))
-        Dim Time_Renamed As Date = TimeValue(clsRegistry.GetSettingExt("Software\PACTware\PACTware 4.0\", "Settings\{F6B6122F-C519-435b-97BB-0A88F5E0FC44}", "DispStartTime", FormatDateTime(Now, DateFormat.LongTime)))
+        Dim Date_Renamed As Date = DateValue(clsRegistry.GetSettingExt(CREGPATH, CSETTINGS, CDISPSTARTDATE, FormatDateTime(Now, DateFormat.ShortDate)))
+        Dim Time_Renamed As Date = TimeValue(clsRegistry.GetSettingExt(CREGPATH, CSETTINGS, CDISPSTARTTIME, FormatDateTime(Now, DateFormat.LongTime)))
         m_DispFilterStartDateTime = New Date(Date_Renamed.Year, Date_Renamed.Month, Date_Renamed.Day, Time_Renamed.Hour, Time_Renamed.Minute, Time_Renamed.Second)
-        Date_Renamed = DateValue(clsRegistry.GetSettingExt("Software\PACTware\PACTware 4.0\", "Settings\{F6B6122F-C519-435b-97BB-0A88F5E0FC44}", "DispEndDate", FormatDateTime(Now, DateFormat.ShortDate)))
-        Time_Renamed = TimeValue(clsRegistry.GetSettingExt("Software\PACTware\PACTware 4.0\", "Settings\{F6B6122F-C519-435b-97BB-0A88F5E0FC44}", "DispEndTime", FormatDateTime(Now, DateFormat.LongTime)))
+        Date_Renamed = DateValue(clsRegistry.GetSettingExt(CREGPATH, CSETTINGS, CDISPENDDATE, FormatDateTime(Now, DateFormat.ShortDate)))
+        Time_Renamed = TimeValue(clsRegistry.GetSettingExt(CREGPATH, CSETTINGS, CDISPENDTIME, FormatDateTime(Now, DateFormat.LongTime)))
         m_DispFilterEndDateTime = New Date(Date_Renamed.Year, Date_Renamed.Month, Date_Renamed.Day, Time_Renamed.Hour, Time_Renamed.Minute, Time_Renamed.Second)
 
-        m_RecMaxLogLen = CLng(Val(clsRegistry.GetSettingExt("Software\PACTware\PACTware 4.0\", "Settings\{F6B6122F-C519-435b-97BB-0A88F5E0FC44}", "RecMaxLogLen", "10000")))
+        m_RecMaxLogLen = CLng(Val(clsRegistry.GetSettingExt(CREGPATH, CSETTINGS, CRECMAXLOGLEN, "10000")))
     End Sub
 
     ''' <summary>
@@ -746,7 +746,7 @@ Partial Public Class ctrlMonitor
 
     Protected Overrides ReadOnly Property IPACTwareDescriptor_Id() As String
         Get
-            Return "{9D188F36-B1E5-410b-A9A1-FA683F5B9236}"
+            Return CCLASSID_CTRL_MONITOR
         End Get
     End Property
 
@@ -1395,13 +1395,13 @@ ErrorHandler:
         Dim column As Column
 
         column = flxComm.Cols(ColName)
-        column.Width = CInt(Val(clsRegistry.GetSettingExt("Software\PACTware\PACTware 4.0\", "Settings\{F6B6122F-C519-435b-97BB-0A88F5E0FC44}", "Column" & ColName & "Width", column.Width.ToString())))
-        column.Move(CInt(Val(clsRegistry.GetSettingExt("Software\PACTware\PACTware 4.0\", "Settings\{F6B6122F-C519-435b-97BB-0A88F5E0FC44}", "Column" & ColName & "Index", column.Index.ToString()))))
+        column.Width = CInt(Val(clsRegistry.GetSettingExt(CREGPATH, CSETTINGS, CCOLUMNPREFIX & ColName & CCOLUMNWIDTHSUFFIX, column.Width.ToString())))
+        column.Move(CInt(Val(clsRegistry.GetSettingExt(CREGPATH, CSETTINGS, CCOLUMNPREFIX & ColName & CCOLUMNINDEXSUFFIX, column.Index.ToString()))))
         'if menu is passed, get its graphical state
         If mnItem IsNot Nothing Then
             ' Stored as "1"/"0"; the default is built from the current visibility, which yields
             ' "-1" for True.
-            mnItem.Checked = CBool(clsRegistry.GetSettingExt("Software\PACTware\PACTware 4.0\", "Settings\{F6B6122F-C519-435b-97BB-0A88F5E0FC44}", "Column" & ColName & "Visible", CInt(column.Visible).ToString()))
+            mnItem.Checked = CBool(clsRegistry.GetSettingExt(CREGPATH, CSETTINGS, CCOLUMNPREFIX & ColName & CCOLUMNVISSUFFIX, CInt(column.Visible).ToString()))
         End If
     End Sub
 
@@ -1427,11 +1427,11 @@ ErrorHandler:
         Dim column As Column
 
         column = flxComm.Cols(ColName)
-        clsRegistry.SaveSettingExt("Software\PACTware\PACTware 4.0\", "Settings\{F6B6122F-C519-435b-97BB-0A88F5E0FC44}", "Column" & ColName & "Width", column.Width.ToString())
-        clsRegistry.SaveSettingExt("Software\PACTware\PACTware 4.0\", "Settings\{F6B6122F-C519-435b-97BB-0A88F5E0FC44}", "Column" & ColName & "Index", column.Index.ToString())
+        clsRegistry.SaveSettingExt(CREGPATH, CSETTINGS, CCOLUMNPREFIX & ColName & CCOLUMNWIDTHSUFFIX, column.Width.ToString())
+        clsRegistry.SaveSettingExt(CREGPATH, CSETTINGS, CCOLUMNPREFIX & ColName & CCOLUMNINDEXSUFFIX, column.Index.ToString())
         'if menu is passed, save graphical state
         If mnItem IsNot Nothing Then
-            clsRegistry.SaveSettingExt("Software\PACTware\PACTware 4.0\", "Settings\{F6B6122F-C519-435b-97BB-0A88F5E0FC44}", "Column" & ColName & "Visible", CStr(IIf(mnItem.Checked, "1", "0")))
+            clsRegistry.SaveSettingExt(CREGPATH, CSETTINGS, CCOLUMNPREFIX & ColName & CCOLUMNVISSUFFIX, CStr(IIf(mnItem.Checked, "1", "0")))
         End If
     End Sub
 

@@ -75,28 +75,27 @@ Friend Class frmMonitorSettings
 
     Private Sub GetMonitorSettings()
 
-        ' Keys are not named symmetrically (RecRegExDestination against DispRegExDest, RecMsgCom
-        ' for chkRecMsgComm). Each name here must match its SaveSettingExt call exactly, or the
-        ' value falls back to its default.
-        regexRecSource.Text = clsRegistry.GetSettingExt("Software\PACTware\PACTware 4.0\", "Settings\{F6B6122F-C519-435b-97BB-0A88F5E0FC44}", "RecRegExSource", "")
-        regexRecDest.Text = clsRegistry.GetSettingExt("Software\PACTware\PACTware 4.0\", "Settings\{F6B6122F-C519-435b-97BB-0A88F5E0FC44}", "RecRegExDestination", "")
-        regexDispSource.Text = clsRegistry.GetSettingExt("Software\PACTware\PACTware 4.0\", "Settings\{F6B6122F-C519-435b-97BB-0A88F5E0FC44}", "DispRegExSource", "")
-        regexDispDest.Text = clsRegistry.GetSettingExt("Software\PACTware\PACTware 4.0\", "Settings\{F6B6122F-C519-435b-97BB-0A88F5E0FC44}", "DispRegExDest", "")
+        ' Each name here must match its SaveSettingExt call, or the value falls back to its
+        ' default.
+        regexRecSource.Text = clsRegistry.GetSettingExt(CREGPATH, CSETTINGS, CRECREGEXSOURCE, "")
+        regexRecDest.Text = clsRegistry.GetSettingExt(CREGPATH, CSETTINGS, CRECREGEXDEST, "")
+        regexDispSource.Text = clsRegistry.GetSettingExt(CREGPATH, CSETTINGS, CDISPREGEXSOURCE, "")
+        regexDispDest.Text = clsRegistry.GetSettingExt(CREGPATH, CSETTINGS, CDISPREGEXDEST, "")
         ' The stored flag is " 1" or " 0". Val skips the leading space, and times -1 turns 1 into
         ' -1, the value of True in Visual Basic, while 0 stays 0.
-        clsCheckbox.SetCheckbox(chkRecMsgDebug, Val(clsRegistry.GetSettingExt("Software\PACTware\PACTware 4.0\", "Settings\{F6B6122F-C519-435b-97BB-0A88F5E0FC44}", "RecMsgDebug", "0")) * -1)
-        clsCheckbox.SetCheckbox(chkRecMsgTrace, Val(clsRegistry.GetSettingExt("Software\PACTware\PACTware 4.0\", "Settings\{F6B6122F-C519-435b-97BB-0A88F5E0FC44}", "RecMsgTrace", "1")) * -1)
-        clsCheckbox.SetCheckbox(chkRecMsgError, Val(clsRegistry.GetSettingExt("Software\PACTware\PACTware 4.0\", "Settings\{F6B6122F-C519-435b-97BB-0A88F5E0FC44}", "RecMsgError", "1")) * -1)
-        clsCheckbox.SetCheckbox(chkRecMsgFDTCall, Val(clsRegistry.GetSettingExt("Software\PACTware\PACTware 4.0\", "Settings\{F6B6122F-C519-435b-97BB-0A88F5E0FC44}", "RecMsgFDTCall", "0")) * -1)
-        clsCheckbox.SetCheckbox(chkRecMsgComm, Val(clsRegistry.GetSettingExt("Software\PACTware\PACTware 4.0\", "Settings\{F6B6122F-C519-435b-97BB-0A88F5E0FC44}", "RecMsgCom", "0")) * -1)
-        clsCheckbox.SetCheckbox(chkDispMsgDebug, Val(clsRegistry.GetSettingExt("Software\PACTware\PACTware 4.0\", "Settings\{F6B6122F-C519-435b-97BB-0A88F5E0FC44}", "DispMsgDebug", "0")) * -1)
-        clsCheckbox.SetCheckbox(chkDispMsgTrace, Val(clsRegistry.GetSettingExt("Software\PACTware\PACTware 4.0\", "Settings\{F6B6122F-C519-435b-97BB-0A88F5E0FC44}", "DispMsgTrace", "1")) * -1)
-        clsCheckbox.SetCheckbox(chkDispMsgError, Val(clsRegistry.GetSettingExt("Software\PACTware\PACTware 4.0\", "Settings\{F6B6122F-C519-435b-97BB-0A88F5E0FC44}", "DispMsgError", "1")) * -1)
-        clsCheckbox.SetCheckbox(chkDispMsgFDTCall, Val(clsRegistry.GetSettingExt("Software\PACTware\PACTware 4.0\", "Settings\{F6B6122F-C519-435b-97BB-0A88F5E0FC44}", "DispMsgFDTCall", "0")) * -1)
-        clsCheckbox.SetCheckbox(chkDispMsgComm, Val(clsRegistry.GetSettingExt("Software\PACTware\PACTware 4.0\", "Settings\{F6B6122F-C519-435b-97BB-0A88F5E0FC44}", "DispMsgCom", "0")) * -1)
-        regexRecMsgText.Text = clsRegistry.GetSettingExt("Software\PACTware\PACTware 4.0\", "Settings\{F6B6122F-C519-435b-97BB-0A88F5E0FC44}", "RecRegExMsgText", "")
-        regexDispMsgText.Text = clsRegistry.GetSettingExt("Software\PACTware\PACTware 4.0\", "Settings\{F6B6122F-C519-435b-97BB-0A88F5E0FC44}", "DispRegExMsgText", "")
-        clsCheckbox.SetCheckbox(chkDispTimeSpan, Val(clsRegistry.GetSettingExt("Software\PACTware\PACTware 4.0\", "Settings\{F6B6122F-C519-435b-97BB-0A88F5E0FC44}", "DispFilterTimeStamp", "0")) * -1)
+        clsCheckbox.SetCheckbox(chkRecMsgDebug, Val(clsRegistry.GetSettingExt(CREGPATH, CSETTINGS, CRECMSGDEBUG, "0")) * -1)
+        clsCheckbox.SetCheckbox(chkRecMsgTrace, Val(clsRegistry.GetSettingExt(CREGPATH, CSETTINGS, CRECMSGTRACE, "1")) * -1)
+        clsCheckbox.SetCheckbox(chkRecMsgError, Val(clsRegistry.GetSettingExt(CREGPATH, CSETTINGS, CRECMSGERROR, "1")) * -1)
+        clsCheckbox.SetCheckbox(chkRecMsgFDTCall, Val(clsRegistry.GetSettingExt(CREGPATH, CSETTINGS, CRECMSGFDTCALL, "0")) * -1)
+        clsCheckbox.SetCheckbox(chkRecMsgComm, Val(clsRegistry.GetSettingExt(CREGPATH, CSETTINGS, CRECMSGCOMM, "0")) * -1)
+        clsCheckbox.SetCheckbox(chkDispMsgDebug, Val(clsRegistry.GetSettingExt(CREGPATH, CSETTINGS, CDISPMSGDEBUG, "0")) * -1)
+        clsCheckbox.SetCheckbox(chkDispMsgTrace, Val(clsRegistry.GetSettingExt(CREGPATH, CSETTINGS, CDISPMSGTRACE, "1")) * -1)
+        clsCheckbox.SetCheckbox(chkDispMsgError, Val(clsRegistry.GetSettingExt(CREGPATH, CSETTINGS, CDISPMSGERROR, "1")) * -1)
+        clsCheckbox.SetCheckbox(chkDispMsgFDTCall, Val(clsRegistry.GetSettingExt(CREGPATH, CSETTINGS, CDISPMSGFDTCALL, "0")) * -1)
+        clsCheckbox.SetCheckbox(chkDispMsgComm, Val(clsRegistry.GetSettingExt(CREGPATH, CSETTINGS, CDISPMSGCOMM, "0")) * -1)
+        regexRecMsgText.Text = clsRegistry.GetSettingExt(CREGPATH, CSETTINGS, CRECREGEXMSGTEXT, "")
+        regexDispMsgText.Text = clsRegistry.GetSettingExt(CREGPATH, CSETTINGS, CDISPREGEXMSGTEXT, "")
+        clsCheckbox.SetCheckbox(chkDispTimeSpan, Val(clsRegistry.GetSettingExt(CREGPATH, CSETTINGS, CDISPTIMESTAMP, "0")) * -1)
         Dim StartDate As Date
         Dim StartTime As Date
 
@@ -104,8 +103,8 @@ Friend Class frmMonitorSettings
         ' formats, and DateValue/TimeValue read them back the same way. A parse exception ends
         ' this method early, so later fields keep their designer values and OnLoad shows the
         ' exception.
-        StartDate = DateValue(clsRegistry.GetSettingExt("Software\PACTware\PACTware 4.0\", "Settings\{F6B6122F-C519-435b-97BB-0A88F5E0FC44}", "DispStartDate", FormatDateTime(Now, DateFormat.ShortDate)))
-        StartTime = TimeValue(clsRegistry.GetSettingExt("Software\PACTware\PACTware 4.0\", "Settings\{F6B6122F-C519-435b-97BB-0A88F5E0FC44}", "DispStartTime", FormatDateTime(Now, DateFormat.LongTime)))
+        StartDate = DateValue(clsRegistry.GetSettingExt(CREGPATH, CSETTINGS, CDISPSTARTDATE, FormatDateTime(Now, DateFormat.ShortDate)))
+        StartTime = TimeValue(clsRegistry.GetSettingExt(CREGPATH, CSETTINGS, CDISPSTARTTIME, FormatDateTime(Now, DateFormat.LongTime)))
 
         ' Takes the date part from one value and the time part from the other, dropping
         ' milliseconds.
@@ -118,8 +117,8 @@ Friend Class frmMonitorSettings
 
 
         ' StartDate and StartTime are reused here for the end values.
-        StartDate = DateValue(clsRegistry.GetSettingExt("Software\PACTware\PACTware 4.0\", "Settings\{F6B6122F-C519-435b-97BB-0A88F5E0FC44}", "DispEndDate", FormatDateTime(Now, DateFormat.ShortDate)))
-        StartTime = TimeValue(clsRegistry.GetSettingExt("Software\PACTware\PACTware 4.0\", "Settings\{F6B6122F-C519-435b-97BB-0A88F5E0FC44}", "DispEndTime", FormatDateTime(Now, DateFormat.LongTime)))
+        StartDate = DateValue(clsRegistry.GetSettingExt(CREGPATH, CSETTINGS, CDISPENDDATE, FormatDateTime(Now, DateFormat.ShortDate)))
+        StartTime = TimeValue(clsRegistry.GetSettingExt(CREGPATH, CSETTINGS, CDISPENDTIME, FormatDateTime(Now, DateFormat.LongTime)))
 
         Dim DispEndDate As New Date(StartDate.Year, StartDate.Month, StartDate.Day, StartTime.Hour, StartTime.Minute, StartTime.Second)
 
@@ -127,7 +126,7 @@ Friend Class frmMonitorSettings
         dtpDispEndTime.Value = DispEndDate
 
         ' Replaces the designer's "5000". When the key is missing, 10000 is used.
-        txtRecMaxLogLength.Text = clsRegistry.GetSettingExt("Software\PACTware\PACTware 4.0\", "Settings\{F6B6122F-C519-435b-97BB-0A88F5E0FC44}", "RecMaxLogLen", "10000")
+        txtRecMaxLogLength.Text = clsRegistry.GetSettingExt(CREGPATH, CSETTINGS, CRECMAXLOGLEN, "10000")
 
 
     End Sub
@@ -194,33 +193,33 @@ Friend Class frmMonitorSettings
             Exit Function
         End If
         'set regex filter expressions
-        clsRegistry.SaveSettingExt("Software\PACTware\PACTware 4.0\", "Settings\{F6B6122F-C519-435b-97BB-0A88F5E0FC44}", "RecRegExSource", regexRecSource.Text)
-        clsRegistry.SaveSettingExt("Software\PACTware\PACTware 4.0\", "Settings\{F6B6122F-C519-435b-97BB-0A88F5E0FC44}", "RecRegExDestination", regexRecDest.Text)
-        clsRegistry.SaveSettingExt("Software\PACTware\PACTware 4.0\", "Settings\{F6B6122F-C519-435b-97BB-0A88F5E0FC44}", "DispRegExSource", regexDispSource.Text)
-        clsRegistry.SaveSettingExt("Software\PACTware\PACTware 4.0\", "Settings\{F6B6122F-C519-435b-97BB-0A88F5E0FC44}", "DispRegExDest", regexDispDest.Text)
+        clsRegistry.SaveSettingExt(CREGPATH, CSETTINGS, CRECREGEXSOURCE, regexRecSource.Text)
+        clsRegistry.SaveSettingExt(CREGPATH, CSETTINGS, CRECREGEXDEST, regexRecDest.Text)
+        clsRegistry.SaveSettingExt(CREGPATH, CSETTINGS, CDISPREGEXSOURCE, regexDispSource.Text)
+        clsRegistry.SaveSettingExt(CREGPATH, CSETTINGS, CDISPREGEXDEST, regexDispDest.Text)
         ' Str puts a leading space before non-negative numbers, so Str(1) writes " 1". The Val
         ' calls on load accept that form.
-        clsRegistry.SaveSettingExt("Software\PACTware\PACTware 4.0\", "Settings\{F6B6122F-C519-435b-97BB-0A88F5E0FC44}", "RecMsgDebug", Str(clsCheckbox.GetCheckbox(chkRecMsgDebug, 1, 0)))
-        clsRegistry.SaveSettingExt("Software\PACTware\PACTware 4.0\", "Settings\{F6B6122F-C519-435b-97BB-0A88F5E0FC44}", "RecMsgTrace", Str(clsCheckbox.GetCheckbox(chkRecMsgTrace, 1, 0)))
-        clsRegistry.SaveSettingExt("Software\PACTware\PACTware 4.0\", "Settings\{F6B6122F-C519-435b-97BB-0A88F5E0FC44}", "RecMsgError", Str(clsCheckbox.GetCheckbox(chkRecMsgError, 1, 0)))
-        clsRegistry.SaveSettingExt("Software\PACTware\PACTware 4.0\", "Settings\{F6B6122F-C519-435b-97BB-0A88F5E0FC44}", "RecMsgFDTCall", Str(clsCheckbox.GetCheckbox(chkRecMsgFDTCall, 1, 0)))
-        clsRegistry.SaveSettingExt("Software\PACTware\PACTware 4.0\", "Settings\{F6B6122F-C519-435b-97BB-0A88F5E0FC44}", "RecMsgCom", Str(clsCheckbox.GetCheckbox(chkRecMsgComm, 1, 0)))
-        clsRegistry.SaveSettingExt("Software\PACTware\PACTware 4.0\", "Settings\{F6B6122F-C519-435b-97BB-0A88F5E0FC44}", "DispMsgDebug", Str(clsCheckbox.GetCheckbox(chkDispMsgDebug, 1, 0)))
-        clsRegistry.SaveSettingExt("Software\PACTware\PACTware 4.0\", "Settings\{F6B6122F-C519-435b-97BB-0A88F5E0FC44}", "DispMsgTrace", Str(clsCheckbox.GetCheckbox(chkDispMsgTrace, 1, 0)))
-        clsRegistry.SaveSettingExt("Software\PACTware\PACTware 4.0\", "Settings\{F6B6122F-C519-435b-97BB-0A88F5E0FC44}", "DispMsgError", Str(clsCheckbox.GetCheckbox(chkDispMsgError, 1, 0)))
-        clsRegistry.SaveSettingExt("Software\PACTware\PACTware 4.0\", "Settings\{F6B6122F-C519-435b-97BB-0A88F5E0FC44}", "DispMsgFDTCall", Str(clsCheckbox.GetCheckbox(chkDispMsgFDTCall, 1, 0)))
-        clsRegistry.SaveSettingExt("Software\PACTware\PACTware 4.0\", "Settings\{F6B6122F-C519-435b-97BB-0A88F5E0FC44}", "DispMsgCom", Str(clsCheckbox.GetCheckbox(chkDispMsgComm, 1, 0)))
-        clsRegistry.SaveSettingExt("Software\PACTware\PACTware 4.0\", "Settings\{F6B6122F-C519-435b-97BB-0A88F5E0FC44}", "RecRegExMsgText", regexRecMsgText.Text)
-        clsRegistry.SaveSettingExt("Software\PACTware\PACTware 4.0\", "Settings\{F6B6122F-C519-435b-97BB-0A88F5E0FC44}", "DispRegExMsgText", regexDispMsgText.Text)
-        clsRegistry.SaveSettingExt("Software\PACTware\PACTware 4.0\", "Settings\{F6B6122F-C519-435b-97BB-0A88F5E0FC44}", "DispFilterTimeStamp", Str(clsCheckbox.GetCheckbox(chkDispTimeSpan, 1, 0)))
+        clsRegistry.SaveSettingExt(CREGPATH, CSETTINGS, CRECMSGDEBUG, Str(clsCheckbox.GetCheckbox(chkRecMsgDebug, 1, 0)))
+        clsRegistry.SaveSettingExt(CREGPATH, CSETTINGS, CRECMSGTRACE, Str(clsCheckbox.GetCheckbox(chkRecMsgTrace, 1, 0)))
+        clsRegistry.SaveSettingExt(CREGPATH, CSETTINGS, CRECMSGERROR, Str(clsCheckbox.GetCheckbox(chkRecMsgError, 1, 0)))
+        clsRegistry.SaveSettingExt(CREGPATH, CSETTINGS, CRECMSGFDTCALL, Str(clsCheckbox.GetCheckbox(chkRecMsgFDTCall, 1, 0)))
+        clsRegistry.SaveSettingExt(CREGPATH, CSETTINGS, CRECMSGCOMM, Str(clsCheckbox.GetCheckbox(chkRecMsgComm, 1, 0)))
+        clsRegistry.SaveSettingExt(CREGPATH, CSETTINGS, CDISPMSGDEBUG, Str(clsCheckbox.GetCheckbox(chkDispMsgDebug, 1, 0)))
+        clsRegistry.SaveSettingExt(CREGPATH, CSETTINGS, CDISPMSGTRACE, Str(clsCheckbox.GetCheckbox(chkDispMsgTrace, 1, 0)))
+        clsRegistry.SaveSettingExt(CREGPATH, CSETTINGS, CDISPMSGERROR, Str(clsCheckbox.GetCheckbox(chkDispMsgError, 1, 0)))
+        clsRegistry.SaveSettingExt(CREGPATH, CSETTINGS, CDISPMSGFDTCALL, Str(clsCheckbox.GetCheckbox(chkDispMsgFDTCall, 1, 0)))
+        clsRegistry.SaveSettingExt(CREGPATH, CSETTINGS, CDISPMSGCOMM, Str(clsCheckbox.GetCheckbox(chkDispMsgComm, 1, 0)))
+        clsRegistry.SaveSettingExt(CREGPATH, CSETTINGS, CRECREGEXMSGTEXT, regexRecMsgText.Text)
+        clsRegistry.SaveSettingExt(CREGPATH, CSETTINGS, CDISPREGEXMSGTEXT, regexDispMsgText.Text)
+        clsRegistry.SaveSettingExt(CREGPATH, CSETTINGS, CDISPTIMESTAMP, Str(clsCheckbox.GetCheckbox(chkDispTimeSpan, 1, 0)))
 
-        clsRegistry.SaveSettingExt("Software\PACTware\PACTware 4.0\", "Settings\{F6B6122F-C519-435b-97BB-0A88F5E0FC44}", "DispStartDate", FormatDateTime(dtpDispStartDate.Value, DateFormat.ShortDate))
-        clsRegistry.SaveSettingExt("Software\PACTware\PACTware 4.0\", "Settings\{F6B6122F-C519-435b-97BB-0A88F5E0FC44}", "DispStartTime", FormatDateTime(dtpDispStartTime.Value, DateFormat.LongTime))
+        clsRegistry.SaveSettingExt(CREGPATH, CSETTINGS, CDISPSTARTDATE, FormatDateTime(dtpDispStartDate.Value, DateFormat.ShortDate))
+        clsRegistry.SaveSettingExt(CREGPATH, CSETTINGS, CDISPSTARTTIME, FormatDateTime(dtpDispStartTime.Value, DateFormat.LongTime))
 
-        clsRegistry.SaveSettingExt("Software\PACTware\PACTware 4.0\", "Settings\{F6B6122F-C519-435b-97BB-0A88F5E0FC44}", "DispEndDate", FormatDateTime(dtpDispEndDate.Value, DateFormat.ShortDate))
-        clsRegistry.SaveSettingExt("Software\PACTware\PACTware 4.0\", "Settings\{F6B6122F-C519-435b-97BB-0A88F5E0FC44}", "DispEndTime", FormatDateTime(dtpDispEndTime.Value, DateFormat.LongTime))
+        clsRegistry.SaveSettingExt(CREGPATH, CSETTINGS, CDISPENDDATE, FormatDateTime(dtpDispEndDate.Value, DateFormat.ShortDate))
+        clsRegistry.SaveSettingExt(CREGPATH, CSETTINGS, CDISPENDTIME, FormatDateTime(dtpDispEndTime.Value, DateFormat.LongTime))
 
-        clsRegistry.SaveSettingExt("Software\PACTware\PACTware 4.0\", "Settings\{F6B6122F-C519-435b-97BB-0A88F5E0FC44}", "RecMaxLogLen", txtRecMaxLogLength.Text)
+        clsRegistry.SaveSettingExt(CREGPATH, CSETTINGS, CRECMAXLOGLEN, txtRecMaxLogLength.Text)
 
         SetMonitorSettings = True
 
