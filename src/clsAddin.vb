@@ -183,7 +183,7 @@ Public Class clsAddin
                         ' Once an id is stored, it switches to CUIMONITORUNLOAD, so the same
                         ' menu entry opens or closes the window. The first and third flags are
                         ' always opposite to each other.
-                        Results1.Add(New PACTwareMenuItem(If(m_MonitorWndId = "", True, False), m_MenuViewMonitorStr, Not m_MonitorWndId = "", True, Nothing, Nothing, PACTwareEnumUserinterfaceType.Window, CStr(IIf(Not m_MonitorWndId = "", CUIMONITORUNLOAD, CUIMONITORLOAD))))
+                        Results1.Add(New PACTwareMenuItem(m_MonitorWndId = "", m_MenuViewMonitorStr, Not m_MonitorWndId = "", True, Nothing, Nothing, PACTwareEnumUserinterfaceType.Window, If(Not m_MonitorWndId = "", CUIMONITORUNLOAD, CUIMONITORLOAD)))
                 End Select
 
             Catch ex As Exception
@@ -339,7 +339,7 @@ Public Class clsAddin
                 ' TypeOf is False for Nothing, so a missing typinfo stays "" and matches
                 ' neither sentinel.
                 If TypeOf params.Result2 Is String Then
-                    typinfo = CStr(params.Result2)
+                    typinfo = params.Result2
                 End If
                 Select Case params.Result1
                     Case PACTwareEnumUserinterfaceType.Window

@@ -401,27 +401,27 @@ Partial Public Class ctrlMonitor
         'msg class
         Select Case MsgClass
             Case MESSAGE_CLASS.MSG_FDTCALL
-                If IIf(m_DisplayMode, Not m_DispMsgFDTCall, Not m_RecMsgFDTCall) Then
+                If If(m_DisplayMode, Not m_DispMsgFDTCall, Not m_RecMsgFDTCall) Then
                     'check failed, entry is not displayed
                     Return True
                 End If
             Case MESSAGE_CLASS.MSG_DEBUG
-                If IIf(m_DisplayMode, Not m_DispMsgDebug, Not m_RecMsgDebug) Then
+                If If(m_DisplayMode, Not m_DispMsgDebug, Not m_RecMsgDebug) Then
                     'check failed, entry is not displayed
                     Return True
                 End If
             Case MESSAGE_CLASS.MSG_TRACE
-                If IIf(m_DisplayMode, Not m_DispMsgTrace, Not m_RecMsgTrace) Then
+                If If(m_DisplayMode, Not m_DispMsgTrace, Not m_RecMsgTrace) Then
                     'check failed, entry is not displayed
                     Return True
                 End If
             Case MESSAGE_CLASS.MSG_ERROR
-                If IIf(m_DisplayMode, Not m_DispMsgError, Not m_RecMsgError) Then
+                If If(m_DisplayMode, Not m_DispMsgError, Not m_RecMsgError) Then
                     'check failed, entry is not displayed
                     Return True
                 End If
             Case MESSAGE_CLASS.MSG_COM
-                If IIf(m_DisplayMode, Not m_DispMsgCom, Not m_RecMsgCom) Then
+                If If(m_DisplayMode, Not m_DispMsgCom, Not m_RecMsgCom) Then
                     'check failed, entry is not displayed
                     Return True
                 End If
@@ -667,7 +667,7 @@ Partial Public Class ctrlMonitor
         'search loop
         While NextEntry And flxComm.Rows.Count > SearchIndex + 1 Or Not NextEntry And SearchIndex > 1
             'next entry
-            SearchIndex = SearchIndex + CInt(IIf(NextEntry, 1, -1))
+            SearchIndex = SearchIndex + If(NextEntry, 1, -1)
             If flxComm.Rows(SearchIndex).Visible Then
                 'line not filtered, check regular expression
                 MsgText = flxComm.GetData(SearchIndex, CCOLMSGTEXT)
@@ -956,7 +956,7 @@ Partial Public Class ctrlMonitor
         For col = 1 To flxComm.Cols.Count
             ' Commas inside values become "." so that Split on load yields the same number of
             ' fields.
-            astr.SetValue(flxComm.Cols(col - 1).Name.Replace(CCSVDELIMITER, CDELIMREPLACER), col - 1)
+            astr(col - 1) = flxComm.Cols(col - 1).Name.Replace(CCSVDELIMITER, CDELIMREPLACER)
         Next col
         csv = Join(astr, CCSVDELIMITER)
         PrintLine(nFile, csv)
@@ -990,7 +990,7 @@ Partial Public Class ctrlMonitor
                             str = flxComm.GetData(row - 1, CCOLMSGTEXT)
                     End Select
                     'set value and inhibit field delimiter in column data 
-                    astr.SetValue(str.Replace(CCSVDELIMITER, CDELIMREPLACER), col - 1)
+                    astr(col - 1) = str.Replace(CCSVDELIMITER, CDELIMREPLACER)
                 Next col
                 csv = Join(astr, CCSVDELIMITER)
                 PrintLine(nFile, csv)
@@ -1071,7 +1071,7 @@ ErrorHandler:
         sLine = LineInput(nFile)
         asLine = Split(sLine, CCSVDELIMITER)
         For nCol = 1 To asLine.Length
-            str = CStr(asLine.GetValue(nCol - 1)).Trim()
+            str = asLine(nCol - 1).Trim()
             'read column filter
             Select Case str
                 Case CCOLENTRYNUMBER
@@ -1097,7 +1097,7 @@ ErrorHandler:
             asLine = Split(sLine, CCSVDELIMITER)
             'check all columns
             For nCol = 1 To asLine.Length
-                str = CStr(asLine.GetValue(nCol - 1)).Trim()
+                str = asLine(nCol - 1).Trim()
                 Select Case nCol
                     Case ColEntryNr
                         If IsNumeric(str) Then
@@ -1350,7 +1350,7 @@ ErrorHandler:
                 End With
             End If
 
-            HighlightStyle = CType(IIf(bActivated, flxComm.Styles("_HighlightOriginal"), flxComm.Styles("_HighlightInactive")), CellStyle)
+            HighlightStyle = If(bActivated, flxComm.Styles("_HighlightOriginal"), flxComm.Styles("_HighlightInactive"))
             With flxComm.Styles.Highlight
                 .BackColor = HighlightStyle.BackColor
                 .ForeColor = HighlightStyle.ForeColor
@@ -1431,7 +1431,7 @@ ErrorHandler:
         clsRegistry.SaveSettingExt(CREGPATH, CSETTINGS, CCOLUMNPREFIX & ColName & CCOLUMNINDEXSUFFIX, column.Index.ToString())
         'if menu is passed, save graphical state
         If mnItem IsNot Nothing Then
-            clsRegistry.SaveSettingExt(CREGPATH, CSETTINGS, CCOLUMNPREFIX & ColName & CCOLUMNVISSUFFIX, CStr(IIf(mnItem.Checked, "1", "0")))
+            clsRegistry.SaveSettingExt(CREGPATH, CSETTINGS, CCOLUMNPREFIX & ColName & CCOLUMNVISSUFFIX, If(mnItem.Checked, "1", "0"))
         End If
     End Sub
 

@@ -39,8 +39,7 @@ Friend Class frmMonitorSettings
         m_Language = New clsControlLanguageHelper(mlanguage, Me, Nothing)
 
         SetLanguage(mlanguage)
-        ' IIf evaluates both pages and returns Object, which is assigned to SelectedTab.
-        TabControl1.SelectedTab = IIf(bDisplayMode, tbpDispMode, tbpRecMode)
+        TabControl1.SelectedTab = If(bDisplayMode, tbpDispMode, tbpRecMode)
         ' Blocks until the form closes. The settings are loaded in OnLoad during this call.
         MyBase.ShowDialog()
         ShowDialog = Not m_Cancel
