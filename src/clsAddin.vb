@@ -39,16 +39,16 @@ Public Class clsAddin
 
 #Region "Form"
     Private Sub SetLanguage()
-        Dim fhName As String
+        Dim className As String
 
         ' The class name is used as the section of both lookups and as the key of the add-in
         ' name. Renaming the class changes which texts are found.
-        fhName = TypeName(Me)
+        className = TypeName(Me)
 
         ' Tracemonitor anzeigen 
-        m_MenuViewMonitorStr = m_MainLanguage.GetString(fhName, "MenuViewMonitor", "&Tracemonitor")
+        m_MenuViewMonitorStr = m_MainLanguage.GetString(className, "MenuViewMonitor", "&Tracemonitor")
         ' Name des Addins
-        m_NameStr = m_MainLanguage.GetString(fhName, fhName, "Trace-Monitor")
+        m_NameStr = m_MainLanguage.GetString(className, className, "Trace-Monitor")
     End Sub
 
     Friend WriteOnly Property MonitorWndId() As String
@@ -79,10 +79,10 @@ Public Class clsAddin
     Private Sub ActionGetUserInterfaceInfo(ByVal state As Object)
         Try
             PWDebug.TraceIn()
-            Dim Exception1 As System.Exception = Nothing
-            Dim Result1 As PACTwareUserInterfaceInformation = Nothing
+            Dim failure As System.Exception = Nothing
+            Dim result As PACTwareUserInterfaceInformation = Nothing
             Dim params As ActionParameterResult2(Of PACTwareEnumUserinterfaceType, String) = DirectCast(state, ActionParameterResult2(Of PACTwareEnumUserinterfaceType, String))
-            Dim AsyncResult As AsyncResult(Of PACTwareUserInterfaceInformation) = DirectCast(params.AsyncResult, AsyncResult(Of PACTwareUserInterfaceInformation))
+            Dim asyncResult As AsyncResult(Of PACTwareUserInterfaceInformation) = DirectCast(params.AsyncResult, AsyncResult(Of PACTwareUserInterfaceInformation))
 
             Try
                 Dim typ As PACTwareEnumUserinterfaceType = params.Result1
@@ -96,25 +96,25 @@ Public Class clsAddin
                             ' Docks as a WPF window when the UI kernel supports it, otherwise
                             ' uses the default display type.
                             If PWPOUiKernel.WPFUiSupported Then
-                                Result1 = New PACTwareUserInterfaceInformation("ctrlMonitor", PACTwareEnumWindowDisplayTyp.WPFDock)
+                                result = New PACTwareUserInterfaceInformation("ctrlMonitor", PACTwareEnumWindowDisplayTyp.WPFDock)
                             Else
-                                Result1 = New PACTwareUserInterfaceInformation("ctrlMonitor")
+                                result = New PACTwareUserInterfaceInformation("ctrlMonitor")
                             End If
                         End If
                     Case PACTwareEnumUserinterfaceType.Dialog
-                        Result1 = New PACTwareUserInterfaceInformation("ctrlAbout")
+                        result = New PACTwareUserInterfaceInformation("ctrlAbout")
                 End Select
 
             Catch ex As System.Exception
-                Exception1 = ex
+                failure = ex
             End Try
 
             ' Failures go into the async result instead of being thrown on the worker thread.
             ' The caller sees them through the End method.
-            If Exception1 IsNot Nothing Then
-                AsyncResult.SetAsCompleted(Exception1, False)
+            If failure IsNot Nothing Then
+                asyncResult.SetAsCompleted(failure, False)
             Else
-                AsyncResult.SetAsCompleted(Result1, False)
+                asyncResult.SetAsCompleted(result, False)
             End If
 
             PWDebug.TraceOut(Nothing)
@@ -124,13 +124,13 @@ Public Class clsAddin
     End Sub
 
     Private Overloads Function BeginGetUserInterfaceInfo(ByVal typ As PACTwareEnumUserinterfaceType, ByVal typinfo As String, ByVal callback As System.AsyncCallback, ByVal state As Object) As IAsyncResult Implements IPACTwareControlInformation.BeginGetUserInterfaceInfo
-        Dim AsyncResult As AsyncResult(Of PACTwareUserInterfaceInformation)
+        Dim asyncResult As AsyncResult(Of PACTwareUserInterfaceInformation)
         Dim params As ActionParameterResult2(Of PACTwareEnumUserinterfaceType, String)
 
-        AsyncResult = New AsyncResult(Of PACTwareUserInterfaceInformation)(callback, state)
+        asyncResult = New AsyncResult(Of PACTwareUserInterfaceInformation)(callback, state)
         ' Packs the arguments for ActionGetUserInterfaceInfo, which completes the returned
         ' async result.
-        params = New ActionParameterResult2(Of PACTwareEnumUserinterfaceType, String)(AsyncResult, "", typ, typinfo)
+        params = New ActionParameterResult2(Of PACTwareEnumUserinterfaceType, String)(asyncResult, "", typ, typinfo)
         Return AsyncResultFactory.StartAction(params, AddressOf ActionGetUserInterfaceInfo)
     End Function
 
@@ -171,33 +171,33 @@ Public Class clsAddin
         Try
             PWDebug.TraceIn()
             Dim params As ActionParameterResult2(Of PACTwareEnumMenuTyp, IPACTwareProjectNode) = DirectCast(state, ActionParameterResult2(Of PACTwareEnumMenuTyp, IPACTwareProjectNode))
-            Dim AsyncResult1 As AsyncResult(Of ReadOnlyCollection(Of PACTwareMenuItem)) = DirectCast(params.AsyncResult, AsyncResult(Of ReadOnlyCollection(Of PACTwareMenuItem)))
-            Dim Exception1 As System.Exception = Nothing
-            Dim Results1 As List(Of PACTwareMenuItem) = Nothing
+            Dim asyncResult As AsyncResult(Of ReadOnlyCollection(Of PACTwareMenuItem)) = DirectCast(params.AsyncResult, AsyncResult(Of ReadOnlyCollection(Of PACTwareMenuItem)))
+            Dim failure As System.Exception = Nothing
+            Dim items As List(Of PACTwareMenuItem) = Nothing
 
             Try
                 Select Case params.Result1
                     Case PACTwareEnumMenuTyp.MainMenu
-                        Results1 = New List(Of PACTwareMenuItem)
+                        items = New List(Of PACTwareMenuItem)
                         ' No monitor window is recorded, so the entry carries CUIMONITORLOAD.
                         ' Once an id is stored, it switches to CUIMONITORUNLOAD, so the same
                         ' menu entry opens or closes the window. The first and third flags are
                         ' always opposite to each other.
-                        Results1.Add(New PACTwareMenuItem(m_MonitorWndId = "", m_MenuViewMonitorStr, Not m_MonitorWndId = "", True, Nothing, Nothing, PACTwareEnumUserinterfaceType.Window, If(Not m_MonitorWndId = "", CUIMONITORUNLOAD, CUIMONITORLOAD)))
+                        items.Add(New PACTwareMenuItem(m_MonitorWndId = "", m_MenuViewMonitorStr, Not m_MonitorWndId = "", True, Nothing, Nothing, PACTwareEnumUserinterfaceType.Window, If(Not m_MonitorWndId = "", CUIMONITORUNLOAD, CUIMONITORLOAD)))
                 End Select
 
             Catch ex As Exception
-                Exception1 = ex
+                failure = ex
             End Try
 
             ' A menu type other than MainMenu completes with Nothing, not with an empty
             ' collection.
-            If Exception1 IsNot Nothing Then
-                AsyncResult1.SetAsCompleted(Exception1, False)
-            ElseIf Not Results1 Is Nothing Then
-                AsyncResult1.SetAsCompleted(Results1.AsReadOnly, False)
+            If failure IsNot Nothing Then
+                asyncResult.SetAsCompleted(failure, False)
+            ElseIf Not items Is Nothing Then
+                asyncResult.SetAsCompleted(items.AsReadOnly, False)
             Else
-                AsyncResult1.SetAsCompleted(Nothing, False)
+                asyncResult.SetAsCompleted(Nothing, False)
             End If
 
             PWDebug.TraceOut(Nothing)
@@ -207,11 +207,11 @@ Public Class clsAddin
     End Sub
 
     Public Function BeginGetMenu(ByVal typ As PACTwareEnumMenuTyp, ByVal node As IPACTwareProjectNode, ByVal callback As System.AsyncCallback, ByVal [state] As Object) As IAsyncResult Implements PWID.Interfaces.IPACTwareAddinKernel.BeginGetMenu
-        Dim AsyncResult1 As AsyncResult(Of ReadOnlyCollection(Of PACTwareMenuItem))
+        Dim asyncResult As AsyncResult(Of ReadOnlyCollection(Of PACTwareMenuItem))
         Dim params As ActionParameterResult2(Of PACTwareEnumMenuTyp, IPACTwareProjectNode)
 
-        AsyncResult1 = New AsyncResult(Of ReadOnlyCollection(Of PACTwareMenuItem))(callback, [state])
-        params = New ActionParameterResult2(Of PACTwareEnumMenuTyp, IPACTwareProjectNode)(AsyncResult1, "", typ, node)
+        asyncResult = New AsyncResult(Of ReadOnlyCollection(Of PACTwareMenuItem))(callback, [state])
+        params = New ActionParameterResult2(Of PACTwareEnumMenuTyp, IPACTwareProjectNode)(asyncResult, "", typ, node)
         ' ActionGetMenu completes this async result with the menu items or an exception.
         Return AsyncResultFactory.StartAction(params, AddressOf ActionGetMenu)
     End Function
@@ -225,16 +225,16 @@ Public Class clsAddin
     Private Sub ActionInitialise(ByVal state As Object)
         Try
             PWDebug.TraceIn()
-            Dim Result1 As Boolean = False
+            Dim result As Boolean = False
             Dim params As ActionParameterResult1(Of IPACTwareUIKernel) = DirectCast(state, ActionParameterResult1(Of IPACTwareUIKernel))
 
-            Dim AsyncResult1 As AsyncResult(Of Boolean) = DirectCast(params.AsyncResult, AsyncResult(Of Boolean))
-            Dim Exception1 As System.Exception = Nothing
+            Dim asyncResult As AsyncResult(Of Boolean) = DirectCast(params.AsyncResult, AsyncResult(Of Boolean))
+            Dim failure As System.Exception = Nothing
 
             Try
                 ' Throws InvalidCastException if the kernel does not implement
                 ' IPACTwareUIKernel2. That exception is passed on through the async result,
-                ' and Result1 stays False.
+                ' and result stays False.
                 PWPOUiKernel = DirectCast(params.Result1, IPACTwareUIKernel2)
                 ' Removed again in ActionUnload. The window reopens only after the host
                 ' reports that initialisation has finished.
@@ -246,16 +246,16 @@ Public Class clsAddin
                 ' Must follow the creation of m_MainLanguage, because SetLanguage reads from
                 ' it.
                 SetLanguage()
-                Result1 = True
+                result = True
 
             Catch ex As System.Exception
-                Exception1 = ex
+                failure = ex
             End Try
 
-            If Exception1 IsNot Nothing Then
-                AsyncResult1.SetAsCompleted(Exception1, False)
+            If failure IsNot Nothing Then
+                asyncResult.SetAsCompleted(failure, False)
             Else
-                AsyncResult1.SetAsCompleted(Result1, False)
+                asyncResult.SetAsCompleted(result, False)
             End If
 
             PWDebug.TraceOut(Nothing)
@@ -265,11 +265,11 @@ Public Class clsAddin
     End Sub
 
     Public Function BeginInitialise(ByVal kernel As IPACTwareUIKernel, ByVal callback As System.AsyncCallback, ByVal state As Object) As IAsyncResult Implements PWID.Interfaces.IPACTwareAddinKernel.BeginInitialise
-        Dim AsyncResult1 As AsyncResult(Of Boolean)
+        Dim asyncResult As AsyncResult(Of Boolean)
         Dim params As ActionParameterResult1(Of IPACTwareUIKernel)
 
-        AsyncResult1 = New AsyncResult(Of Boolean)(callback, state)
-        params = New ActionParameterResult1(Of IPACTwareUIKernel)(AsyncResult1, "", kernel)
+        asyncResult = New AsyncResult(Of Boolean)(callback, state)
+        params = New ActionParameterResult1(Of IPACTwareUIKernel)(asyncResult, "", kernel)
         ' ActionInitialise completes this with True, or with the exception that stopped
         ' initialisation.
         Return AsyncResultFactory.StartAction(params, AddressOf ActionInitialise)
@@ -282,11 +282,11 @@ Public Class clsAddin
     Private Sub ActionSetLanguage(ByVal state As Object)
         Try
             PWDebug.TraceIn()
-            Dim Result1 As Boolean = False
+            Dim result As Boolean = False
             Dim params As ActionParameterResult1(Of Integer) = DirectCast(state, ActionParameterResult1(Of Integer))
 
-            Dim AsyncResult1 As AsyncResult(Of Boolean) = DirectCast(params.AsyncResult, AsyncResult(Of Boolean))
-            Dim Exception1 As System.Exception = Nothing
+            Dim asyncResult As AsyncResult(Of Boolean) = DirectCast(params.AsyncResult, AsyncResult(Of Boolean))
+            Dim failure As System.Exception = Nothing
 
             Try
                 ' Strings are reloaded only when the LCID actually changes. The result is True
@@ -295,16 +295,16 @@ Public Class clsAddin
                     m_MainLanguage.SetLanguageLcid(params.Result1, False)
                     SetLanguage()
                 End If
-                Result1 = True
+                result = True
 
             Catch ex As Exception
-                Exception1 = ex
+                failure = ex
             End Try
 
-            If Exception1 IsNot Nothing Then
-                AsyncResult1.SetAsCompleted(Exception1, False)
+            If failure IsNot Nothing Then
+                asyncResult.SetAsCompleted(failure, False)
             Else
-                AsyncResult1.SetAsCompleted(Result1, False)
+                asyncResult.SetAsCompleted(result, False)
             End If
 
             PWDebug.TraceOut(Nothing)
@@ -314,11 +314,11 @@ Public Class clsAddin
     End Sub
 
     Public Function BeginSetLanguage(ByVal languageid As Integer, ByVal callback As System.AsyncCallback, ByVal state As Object) As IAsyncResult Implements PWID.Interfaces.IPACTwareAddinKernel.BeginSetLanguage
-        Dim AsyncResult1 As AsyncResult(Of Boolean)
+        Dim asyncResult As AsyncResult(Of Boolean)
         Dim params As ActionParameterResult1(Of Integer)
 
-        AsyncResult1 = New AsyncResult(Of Boolean)(callback, state)
-        params = New ActionParameterResult1(Of Integer)(AsyncResult1, "", languageid)
+        asyncResult = New AsyncResult(Of Boolean)(callback, state)
+        params = New ActionParameterResult1(Of Integer)(asyncResult, "", languageid)
         Return AsyncResultFactory.StartAction(params, AddressOf ActionSetLanguage)
     End Function
 
@@ -330,9 +330,9 @@ Public Class clsAddin
         Try
             PWDebug.TraceIn()
             Dim params As ActionParameterResult2(Of PACTwareEnumUserinterfaceType, String) = DirectCast(state, ActionParameterResult2(Of PACTwareEnumUserinterfaceType, String))
-            Dim AsyncResult As AsyncResult(Of String) = DirectCast(params.AsyncResult, AsyncResult(Of String))
-            Dim Exception1 As System.Exception = Nothing
-            Dim Result1 As String = ""
+            Dim asyncResult As AsyncResult(Of String) = DirectCast(params.AsyncResult, AsyncResult(Of String))
+            Dim failure As System.Exception = Nothing
+            Dim result As String = ""
 
             Try
                 Dim typinfo As String = ""
@@ -352,8 +352,8 @@ Public Class clsAddin
                                     If piwin.Id = m_MonitorWndId Then
                                         ' The new GUID is returned from EndStartApplication as
                                         ' the reference id of this unload request.
-                                        Result1 = clsGuid.GetGuid(False)
-                                        piwin.BeginUnload(Result1, Nothing, Nothing)
+                                        result = clsGuid.GetGuid(False)
+                                        piwin.BeginUnload(result, Nothing, Nothing)
                                         ' Only the first window with a matching id is
                                         ' unloaded.
                                         Exit For
@@ -364,19 +364,19 @@ Public Class clsAddin
                     Case PACTwareEnumUserinterfaceType.Dialog
                         ' Every dialog request gets a fresh GUID, which is returned as its
                         ' reference id.
-                        Result1 = clsGuid.GetGuid(False)
-                        PWPOUiKernel.BeginShowModalWindow(Result1, Me, PACTwareEnumUserinterfaceType.Dialog, "", Nothing, Nothing, Nothing)
+                        result = clsGuid.GetGuid(False)
+                        PWPOUiKernel.BeginShowModalWindow(result, Me, PACTwareEnumUserinterfaceType.Dialog, "", Nothing, Nothing, Nothing)
 
                 End Select
 
             Catch ex As Exception
-                Exception1 = ex
+                failure = ex
             End Try
 
-            If Exception1 IsNot Nothing Then
-                AsyncResult.SetAsCompleted(Exception1, False)
+            If failure IsNot Nothing Then
+                asyncResult.SetAsCompleted(failure, False)
             Else
-                AsyncResult.SetAsCompleted(Result1, False)
+                asyncResult.SetAsCompleted(result, False)
             End If
 
             PWDebug.TraceOut(Nothing)
@@ -387,9 +387,9 @@ Public Class clsAddin
 
     Private Function BeginStartApplication(ByVal typ As PACTwareEnumUserinterfaceType, ByVal typinfo As String, ByVal callback As System.AsyncCallback, ByVal [state] As Object) As System.IAsyncResult Implements IPACTwareAddinKernel.BeginStartApplication
         Dim params As ActionParameterResult2(Of PACTwareEnumUserinterfaceType, String)
-        Dim AsyncResult As AsyncResult(Of String)
-        AsyncResult = New AsyncResult(Of String)(callback, [state])
-        params = New ActionParameterResult2(Of PACTwareEnumUserinterfaceType, String)(AsyncResult, "", typ, typinfo)
+        Dim asyncResult As AsyncResult(Of String)
+        asyncResult = New AsyncResult(Of String)(callback, [state])
+        params = New ActionParameterResult2(Of PACTwareEnumUserinterfaceType, String)(asyncResult, "", typ, typinfo)
         ' ActionStartApplication completes this with the reference GUID, or "" when nothing
         ' was started.
         Return AsyncResultFactory.StartAction(params, AddressOf ActionStartApplication)
@@ -410,11 +410,11 @@ Public Class clsAddin
     Private Sub ActionUnload(ByVal state As Object)
         Try
             PWDebug.TraceIn()
-            Dim Result1 As Boolean = False
+            Dim result As Boolean = False
             Dim params As ActionParameter = DirectCast(state, ActionParameter)
 
-            Dim AsyncResult1 As AsyncResult(Of Boolean) = DirectCast(params.AsyncResult, AsyncResult(Of Boolean))
-            Dim Exception1 As System.Exception = Nothing
+            Dim asyncResult As AsyncResult(Of Boolean) = DirectCast(params.AsyncResult, AsyncResult(Of Boolean))
+            Dim failure As System.Exception = Nothing
 
             Try
                 ' Defaults to "0", so the flag is also cleared when no monitor window exists
@@ -458,16 +458,16 @@ Public Class clsAddin
                 PWBOLog = Nothing
 
                 m_PACTware = Nothing
-                Result1 = True
+                result = True
 
             Catch ex As System.Exception
-                Exception1 = ex
+                failure = ex
             End Try
 
-            If Exception1 IsNot Nothing Then
-                AsyncResult1.SetAsCompleted(Exception1, False)
+            If failure IsNot Nothing Then
+                asyncResult.SetAsCompleted(failure, False)
             Else
-                AsyncResult1.SetAsCompleted(Result1, False)
+                asyncResult.SetAsCompleted(result, False)
             End If
 
             PWDebug.TraceOut(Nothing)
@@ -477,11 +477,11 @@ Public Class clsAddin
     End Sub
 
     Public Function BeginUnload(ByVal callback As System.AsyncCallback, ByVal state As Object) As IAsyncResult Implements IPACTwareAddinKernel.BeginUnload
-        Dim AsyncResult1 As AsyncResult(Of Boolean)
+        Dim asyncResult As AsyncResult(Of Boolean)
         Dim params As ActionParameter
 
-        AsyncResult1 = New AsyncResult(Of Boolean)(callback, state)
-        params = New ActionParameter(AsyncResult1, "")
+        asyncResult = New AsyncResult(Of Boolean)(callback, state)
+        params = New ActionParameter(asyncResult, "")
         ' ActionUnload saves the reopen flag and releases the kernel references before
         ' completing.
         Return AsyncResultFactory.StartAction(params, AddressOf ActionUnload)

@@ -182,12 +182,12 @@ Partial Public Class ctrlMonitor
         m_DispFilterTimeStamp = Val(clsRegistry.GetSettingExt(CREGPATH, CSETTINGS, CDISPTIMESTAMP, "0")) <> 0
         ' Date and time are stored separately and parsed in the current culture. Milliseconds are
         ' dropped when combined, and a missing value defaults to now.
-        Dim Date_Renamed As Date = DateValue(clsRegistry.GetSettingExt(CREGPATH, CSETTINGS, CDISPSTARTDATE, FormatDateTime(Now, DateFormat.ShortDate)))
-        Dim Time_Renamed As Date = TimeValue(clsRegistry.GetSettingExt(CREGPATH, CSETTINGS, CDISPSTARTTIME, FormatDateTime(Now, DateFormat.LongTime)))
-        m_DispFilterStartDateTime = New Date(Date_Renamed.Year, Date_Renamed.Month, Date_Renamed.Day, Time_Renamed.Hour, Time_Renamed.Minute, Time_Renamed.Second)
-        Date_Renamed = DateValue(clsRegistry.GetSettingExt(CREGPATH, CSETTINGS, CDISPENDDATE, FormatDateTime(Now, DateFormat.ShortDate)))
-        Time_Renamed = TimeValue(clsRegistry.GetSettingExt(CREGPATH, CSETTINGS, CDISPENDTIME, FormatDateTime(Now, DateFormat.LongTime)))
-        m_DispFilterEndDateTime = New Date(Date_Renamed.Year, Date_Renamed.Month, Date_Renamed.Day, Time_Renamed.Hour, Time_Renamed.Minute, Time_Renamed.Second)
+        Dim StoredDate As Date = DateValue(clsRegistry.GetSettingExt(CREGPATH, CSETTINGS, CDISPSTARTDATE, FormatDateTime(Now, DateFormat.ShortDate)))
+        Dim StoredTime As Date = TimeValue(clsRegistry.GetSettingExt(CREGPATH, CSETTINGS, CDISPSTARTTIME, FormatDateTime(Now, DateFormat.LongTime)))
+        m_DispFilterStartDateTime = New Date(StoredDate.Year, StoredDate.Month, StoredDate.Day, StoredTime.Hour, StoredTime.Minute, StoredTime.Second)
+        StoredDate = DateValue(clsRegistry.GetSettingExt(CREGPATH, CSETTINGS, CDISPENDDATE, FormatDateTime(Now, DateFormat.ShortDate)))
+        StoredTime = TimeValue(clsRegistry.GetSettingExt(CREGPATH, CSETTINGS, CDISPENDTIME, FormatDateTime(Now, DateFormat.LongTime)))
+        m_DispFilterEndDateTime = New Date(StoredDate.Year, StoredDate.Month, StoredDate.Day, StoredTime.Hour, StoredTime.Minute, StoredTime.Second)
 
         m_RecMaxLogLen = CLng(Val(clsRegistry.GetSettingExt(CREGPATH, CSETTINGS, CRECMAXLOGLEN, "10000")))
     End Sub
@@ -227,7 +227,7 @@ Partial Public Class ctrlMonitor
     ''' rows keep the default style.
     ''' </summary>
     Private Sub AddGridEntry(ByVal EntryNr As Integer, ByVal Source As String, ByVal SourceType As PACTwareEnumObjectTyp, ByVal Destination As String, ByVal DestinationType As PACTwareEnumObjectTyp, ByVal TimeStamp As Date, ByVal MsgClass As MESSAGE_CLASS, ByVal MsgText As String)
-        Dim sMsgClass As String
+        Dim sText As String
         Dim Row As Row
 
         Try
@@ -253,41 +253,40 @@ Partial Public Class ctrlMonitor
             flxComm.SetData(Row.SafeIndex, CCOLTIMESTAMP, TimeStamp)
             Select Case MsgClass
                 Case MESSAGE_CLASS.MSG_DEBUG
-                    sMsgClass = m_MsgDebug
+                    sText = m_MsgDebug
                     Row.Style = flxComm.Styles("MsgDebug")
                 Case MESSAGE_CLASS.MSG_TRACE
-                    sMsgClass = m_MsgTrace
+                    sText = m_MsgTrace
                 Case MESSAGE_CLASS.MSG_ERROR
-                    sMsgClass = m_MsgError
+                    sText = m_MsgError
                     Row.Style = flxComm.Styles("MsgError")
                 Case MESSAGE_CLASS.MSG_FDTCALL
-                    sMsgClass = m_MsgFDTCall
+                    sText = m_MsgFDTCall
                     Row.Style = flxComm.Styles("MsgFDTCall")
                 Case MESSAGE_CLASS.MSG_COM
-                    sMsgClass = m_MsgCom
+                    sText = m_MsgCom
                 Case Else
-                    sMsgClass = m_MsgUnknown
+                    sText = m_MsgUnknown
             End Select
-            flxComm.SetData(Row.SafeIndex, CCOLMSGCLASS, sMsgClass)
+            flxComm.SetData(Row.SafeIndex, CCOLMSGCLASS, sText)
             flxComm.SetUserData(Row.SafeIndex, CCOLMSGCLASS, MsgClass)
-            ' Message text is cut to 10000 characters. sMsgClass is reused here to hold the text,
-            ' not the class.
+            ' Message text is cut to 10000 characters.
             If MsgText.Length > 10000 Then
-                sMsgClass = MsgText.Substring(0, 10000)
+                sText = MsgText.Substring(0, 10000)
             Else
-                sMsgClass = MsgText
+                sText = MsgText
             End If
             'count indention
-            If Mid(sMsgClass, 1, 1) = "-" Then
+            If Mid(sText, 1, 1) = "-" Then
                 m_StackDepth -= 1
                 If m_StackDepth < 0 Then
                     m_StackDepth = 0
                 End If
             End If
             If m_StackDepth > 0 Then
-                sMsgClass = Space(m_StackDepth) & sMsgClass
+                sText = Space(m_StackDepth) & sText
             End If
-            flxComm.SetData(Row.SafeIndex, CCOLMSGTEXT, sMsgClass)
+            flxComm.SetData(Row.SafeIndex, CCOLMSGTEXT, sText)
             ' A "+" line raises depth only after it is written, so the opening line itself is not
             ' indented. Example: "+A" at depth 0 is shown as "+A" and depth becomes 1; "x" is
             ' shown as " x"; "-A" returns depth to 0 and is shown as "-A".
@@ -1311,7 +1310,7 @@ ErrorHandler:
     ''' <summary>
     ''' Keeps a column from being dragged narrower than COL_MINWIDTH.
     ''' </summary>
-    Private Sub flxComm__AfterResizeColumn(ByVal sender As Object, ByVal e As C1.Win.C1FlexGrid.RowColEventArgs) Handles flxComm.AfterResizeColumn
+    Private Sub flxComm_AfterResizeColumn(ByVal sender As Object, ByVal e As C1.Win.C1FlexGrid.RowColEventArgs) Handles flxComm.AfterResizeColumn
         'restrict minimum of visible column
         If flxComm.Cols(e.Col).Width < COL_MINWIDTH Then
             flxComm.Cols(e.Col).Width = COL_MINWIDTH

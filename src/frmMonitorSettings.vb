@@ -95,19 +95,19 @@ Friend Class frmMonitorSettings
         regexRecMsgText.Text = clsRegistry.GetSettingExt(CREGPATH, CSETTINGS, CRECREGEXMSGTEXT, "")
         regexDispMsgText.Text = clsRegistry.GetSettingExt(CREGPATH, CSETTINGS, CDISPREGEXMSGTEXT, "")
         clsCheckbox.SetCheckbox(chkDispTimeSpan, Val(clsRegistry.GetSettingExt(CREGPATH, CSETTINGS, CDISPTIMESTAMP, "0")) * -1)
-        Dim StartDate As Date
-        Dim StartTime As Date
+        Dim StoredDate As Date
+        Dim StoredTime As Date
 
         ' Dates and times are stored as text in the current culture's short-date and long-time
         ' formats, and DateValue/TimeValue read them back the same way. A parse exception ends
         ' this method early, so later fields keep their designer values and OnLoad shows the
         ' exception.
-        StartDate = DateValue(clsRegistry.GetSettingExt(CREGPATH, CSETTINGS, CDISPSTARTDATE, FormatDateTime(Now, DateFormat.ShortDate)))
-        StartTime = TimeValue(clsRegistry.GetSettingExt(CREGPATH, CSETTINGS, CDISPSTARTTIME, FormatDateTime(Now, DateFormat.LongTime)))
+        StoredDate = DateValue(clsRegistry.GetSettingExt(CREGPATH, CSETTINGS, CDISPSTARTDATE, FormatDateTime(Now, DateFormat.ShortDate)))
+        StoredTime = TimeValue(clsRegistry.GetSettingExt(CREGPATH, CSETTINGS, CDISPSTARTTIME, FormatDateTime(Now, DateFormat.LongTime)))
 
         ' Takes the date part from one value and the time part from the other, dropping
         ' milliseconds.
-        Dim DispStartDate As New Date(StartDate.Year, StartDate.Month, StartDate.Day, StartTime.Hour, StartTime.Minute, StartTime.Second)
+        Dim DispStartDate As New Date(StoredDate.Year, StoredDate.Month, StoredDate.Day, StoredTime.Hour, StoredTime.Minute, StoredTime.Second)
 
         ' Both pickers get the full value. On save, the date comes only from the date picker and
         ' the time only from the time picker.
@@ -115,11 +115,10 @@ Friend Class frmMonitorSettings
         dtpDispStartTime.Value = DispStartDate
 
 
-        ' StartDate and StartTime are reused here for the end values.
-        StartDate = DateValue(clsRegistry.GetSettingExt(CREGPATH, CSETTINGS, CDISPENDDATE, FormatDateTime(Now, DateFormat.ShortDate)))
-        StartTime = TimeValue(clsRegistry.GetSettingExt(CREGPATH, CSETTINGS, CDISPENDTIME, FormatDateTime(Now, DateFormat.LongTime)))
+        StoredDate = DateValue(clsRegistry.GetSettingExt(CREGPATH, CSETTINGS, CDISPENDDATE, FormatDateTime(Now, DateFormat.ShortDate)))
+        StoredTime = TimeValue(clsRegistry.GetSettingExt(CREGPATH, CSETTINGS, CDISPENDTIME, FormatDateTime(Now, DateFormat.LongTime)))
 
-        Dim DispEndDate As New Date(StartDate.Year, StartDate.Month, StartDate.Day, StartTime.Hour, StartTime.Minute, StartTime.Second)
+        Dim DispEndDate As New Date(StoredDate.Year, StoredDate.Month, StoredDate.Day, StoredTime.Hour, StoredTime.Minute, StoredTime.Second)
 
         dtpDispEndDate.Value = DispEndDate
         dtpDispEndTime.Value = DispEndDate

@@ -99,7 +99,7 @@ Friend Class frmMsgProperties
     '* Methods
     '**********************************************************************
     '*
-    '* Name       : Fillform
+    '* Name       : FillForm
     '* Purpose    : Fill the form 
     '* Inputs     : -
     '* Required   : 
@@ -108,7 +108,7 @@ Friend Class frmMsgProperties
     '*
     '**********************************************************************
 
-    Private Sub Fillform()
+    Private Sub FillForm()
 
         Const ProcName As String = "FillForm"
 
@@ -116,7 +116,7 @@ Friend Class frmMsgProperties
         '* initialize form:
         '*
 
-        Dim RowIndex As Integer
+        Dim EntryNr As Integer
         Dim Source As String = ""
         Dim Destination As String = ""
         Dim TimeStamp As Date
@@ -125,7 +125,7 @@ Friend Class frmMsgProperties
 
         ' When no entry is returned, every field is cleared below. The step buttons are still
         ' re-evaluated after that.
-        If m_Monitor.GetSelectedGridEntry(RowIndex, Source, Destination, TimeStamp, MsgClass, MsgText) Then
+        If m_Monitor.GetSelectedGridEntry(EntryNr, Source, Destination, TimeStamp, MsgClass, MsgText) Then
 
             Dim s As String
 
@@ -237,7 +237,7 @@ Friend Class frmMsgProperties
     End Sub
 
     <System.Diagnostics.CodeAnalysis.SuppressMessage("Microsoft.Usage", "CA1811:AvoidUncalledPrivateCode")> _
-    Private Sub btExtend_Click(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles btExpand.Click
+    Private Sub btExpand_Click(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles btExpand.Click
         SetExpanded(Not m_Expanded)
     End Sub
 
