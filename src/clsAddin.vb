@@ -56,8 +56,7 @@ Public Class clsAddin
             m_MonitorWndId = value
             ' Raising MenuChangedEvent for the main menu lets the host fetch the menu again.
             ' The item built in ActionGetMenu then shows the toggle that matches the new id.
-            Dim eventArgs As New PACTwareEventMenuChangedArgs(PACTwareEnumMenuTyp.MainMenu, Nothing)
-            RaiseEvent MenuChangedEvent(Me, eventArgs)
+            RaiseEvent MenuChangedEvent(Me, New PACTwareEventMenuChangedArgs(PACTwareEnumMenuTyp.MainMenu, Nothing))
         End Set
     End Property
 

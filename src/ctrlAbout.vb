@@ -9,8 +9,6 @@ Public Class ctrlAbout
 
 #Region "Language"
     Public Sub SetLanguage()
-        Dim strControl As String = TypeName(Me)
-
         ' m_Language exists only after OnInitialized has succeeded, so call this only after
         ' that.
         m_Language.Update()

@@ -312,8 +312,6 @@ Partial Public Class ctrlMonitor
     ''' MSG_UNKNOWN. The time stamp is taken at arrival (Now).
     ''' </summary>
     Private Function IsFilteredLog(ByVal desc As PACTwareLogDescriptor, ByRef Source As String, ByRef SourceType As PACTwareEnumObjectTyp, ByRef Destination As String, ByRef DestinationType As PACTwareEnumObjectTyp, ByRef MsgClass As MESSAGE_CLASS, ByRef TimeStamp As Date) As Boolean
-        Dim info As IPACTwareInfomation
-
         MsgClass = MESSAGE_CLASS.MSG_UNKNOWN
 
         'get source information
@@ -324,8 +322,7 @@ Partial Public Class ctrlMonitor
             Try
                 ' If the object does not implement the info interface, the cast throws and the
                 ' type name is shown instead.
-                info = CType(desc.Source, IPACTwareInfomation)
-                Source = info.Name
+                Source = CType(desc.Source, IPACTwareInfomation).Name
             Catch ex As Exception
                 Source = TypeName(desc.Source)
             End Try
@@ -337,8 +334,7 @@ Partial Public Class ctrlMonitor
             MsgClass = MESSAGE_CLASS.MSG_FDTCALL
             DestinationType = desc.Destination.ObjectTyp
             Try
-                info = CType(desc.Destination, IPACTwareInfomation)
-                Destination = info.Name
+                Destination = CType(desc.Destination, IPACTwareInfomation).Name
             Catch ex As Exception
                 Destination = TypeName(desc.Destination)
             End Try

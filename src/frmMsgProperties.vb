@@ -77,9 +77,6 @@ Friend Class frmMsgProperties
 
     Private Sub SetLanguage()
 
-        Const ProcName As String = "SetLanguage"
-        Dim ClassName As String = TypeName(Me)
-
         m_Language.Update()
 
         m_MsgUnknown = m_Language.GetString("MsgUnknown", "Unbekannt")
@@ -109,8 +106,6 @@ Friend Class frmMsgProperties
     '**********************************************************************
 
     Private Sub FillForm()
-
-        Const ProcName As String = "FillForm"
 
         '*
         '* initialize form:
@@ -253,8 +248,6 @@ Friend Class frmMsgProperties
     '**********************************************************************
 
     Protected Overloads Overrides Sub OnLoad(ByVal e As System.EventArgs)
-        Const ProcName As String = "OnLoad"
-
         Try
             PWUtil5.PWDebug.TraceIn()
 
