@@ -1,6 +1,6 @@
 Imports PWID.Classes
 
-''' <summary>J1 to J7: the add-in as the host calls it.</summary>
+''' <summary>The add-in as the host calls it.</summary>
 Public Class AddinTests
 
     Private Class PlainKernel

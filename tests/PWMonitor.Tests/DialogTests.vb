@@ -1,4 +1,4 @@
-''' <summary>J14, J16 and J18: the settings dialog, the column menu and the message properties.</summary>
+''' <summary>The settings dialog, the column menu and the message properties.</summary>
 Public Class DialogTests
 
     ''' <summary>Clicks the monitor's settings button; click ends when the dialog has closed.</summary>

@@ -1,6 +1,6 @@
 Imports System.Text.RegularExpressions
 
-''' <summary>J11, J12 and J17: saving, opening and sorting the monitor's rows.</summary>
+''' <summary>Saving, opening and sorting the monitor's rows.</summary>
 Public Class FileTests
 
     Private Shared ReadOnly LoadedLog As String() = {

@@ -1,4 +1,4 @@
-''' <summary>J8 to J10 and J13: the monitor records, replays and clears the host's log entries.</summary>
+''' <summary>The monitor records, replays and clears the host's log entries.</summary>
 Public Class RecordTests
 
     <Fact>

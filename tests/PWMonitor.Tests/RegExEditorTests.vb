@@ -1,4 +1,4 @@
-''' <summary>J15: the pattern editor beside each pattern field of the settings dialog.</summary>
+''' <summary>The pattern editor beside each pattern field of the settings dialog.</summary>
 Public Class RegExEditorTests
 
     <Theory>
