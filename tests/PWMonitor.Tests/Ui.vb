@@ -103,8 +103,11 @@ Friend Module Ui
     End Function
 
     ''' <summary>
-    ''' Clicks the button, types a file name into the file dialog that it opens and clicks the
-    ''' dialog's Save or Open button; returns when the button's work is done.
+    ''' Clicks the button, answers the file dialog that it opens and returns when the button's work is
+    ''' done. The dialog first goes to the user's own folder from its places bar, so that it does not
+    ''' matter where it starts: Mono's starts in the last folder it showed, and when that is gone, in a
+    ''' Desktop folder that may be missing too, where Save or Open only says so. Then the file name is
+    ''' typed and the dialog's Save or Open button clicked.
     ''' </summary>
     Friend Sub AnswerFileDialog(ByVal button As Button, ByVal fileName As String)
         Dim click As IAsyncResult = StartOnUi(AddressOf button.PerformClick)
@@ -112,6 +115,7 @@ Friend Module Ui
         WaitUntil(Function() dialog() IsNot Nothing, "the file dialog")
         OnUi(Sub()
                  Dim form As Form = dialog()
+                 Raise(form.Controls.OfType(Of Control)().SelectMany(Function(c) c.Controls.OfType(Of Control)()).First(Function(c) c.Text = "Personal"), "Click", EventArgs.Empty)
                  form.Controls.OfType(Of ComboBox)().Where(Function(c) c.GetType() Is GetType(ComboBox)).OrderBy(Function(c) c.Top).First().Text = fileName
                  form.Controls.OfType(Of Button)().First(Function(b) b.Text = form.Text.Replace(" As", "")).PerformClick()
              End Sub)
