@@ -103,11 +103,10 @@ Friend Module Ui
     End Function
 
     ''' <summary>
-    ''' Clicks the button, answers the file dialog that it opens and returns when the button's work is
-    ''' done. The dialog first goes to the user's own folder from its places bar, so that it does not
-    ''' matter where it starts: Mono's starts in the last folder it showed, and when that is gone, in a
-    ''' Desktop folder that may be missing too, where Save or Open only says so. Then the file name is
-    ''' typed and the dialog's Save or Open button clicked.
+    ''' Clicks the button and answers the file dialog that it opens: goes to the user's own folder from
+    ''' its places bar, types the file name and clicks Save or Open; returns when the button's work is
+    ''' done. Mono's dialog starts in the folder it showed last, or in a Desktop folder that may be
+    ''' missing, where Save or Open stops at a message box.
     ''' </summary>
     Friend Sub AnswerFileDialog(ByVal button As Button, ByVal fileName As String)
         Dim click As IAsyncResult = StartOnUi(AddressOf button.PerformClick)
